@@ -20,7 +20,7 @@ Partial Public Class frmFullParameters
             ' Without a vbLf there is no complete line yet, so the pass only polls again.
             If InStr(parameters, vbLf) <> 0 Then
                 ' dummy keeps the line with its vbLf and any vbCr. That is why every value below
-                ' is passed through TrimEnd({vbCr, vbLf}) before use.
+                ' is passed through TrimEnd(vbCr, vbLf) before use.
                 dummy = Mid(parameters, 1, InStr(parameters, vbLf))
                 parameters = Mid(parameters, InStr(parameters, vbLf) + 1)
                 ' Each test compares the first N characters case-insensitively, where N is the
@@ -35,27 +35,27 @@ Partial Public Class frmFullParameters
                 If StrComp(Mid(dummy, 1, 5), "APN: ", vbTextCompare) = 0 Then
                     ' The value starts right after the 5-character prefix. For example, "APN: abc"
                     ' & vbCr & vbLf gives "abc".
-                    TxtSam_APN.Text = Mid(dummy, 6).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_APN.Text = Mid(dummy, 6).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "USERNAME: ", vbTextCompare) = 0 Then
-                    TxtSam_Username.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_Username.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "PASSWORD: ", vbTextCompare) = 0 Then
-                    TxtSam_Password.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_Password.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "LTCPPORT: ", vbTextCompare) = 0 Then
-                    TxtSam_LTCPPort.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_LTCPPort.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 8), "RTCPIP: ", vbTextCompare) = 0 Then
-                    TxtSam_RTCPIP.Text = Mid(dummy, 9).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_RTCPIP.Text = Mid(dummy, 9).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "RTCPPORT: ", vbTextCompare) = 0 Then
-                    TxtSam_RTCPPort.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_RTCPPort.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 9), "TCPMODE: ", vbTextCompare) = 0 Then
                     ' Only "0" and "1" change the selection. Any other value leaves the radio
                     ' buttons as they were.
-                    Select Case Mid(dummy, 10).TrimEnd({vbCr, vbLf}) 'separator
+                    Select Case Mid(dummy, 10).TrimEnd(vbCr, vbLf) 'separator
                         Case "0"
                             RadioButtonTCPServer.Select()
                         Case "1"
@@ -63,41 +63,41 @@ Partial Public Class frmFullParameters
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 10), "LUDPPORT: ", vbTextCompare) = 0 Then
-                    TxtSam_LUDPPort.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_LUDPPort.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 8), "RUDPIP: ", vbTextCompare) = 0 Then
-                    TxtSam_RUDPIP.Text = Mid(dummy, 9).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_RUDPIP.Text = Mid(dummy, 9).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "RUDPPORT: ", vbTextCompare) = 0 Then
-                    TxtSam_RUDPPort.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_RUDPPort.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "BAUDRATE: ", vbTextCompare) = 0 Then
-                    CboSam_Baudrate.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    CboSam_Baudrate.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 9), "DATALEN: ", vbTextCompare) = 0 Then
-                    CboSam_Datalen.Text = Mid(dummy, 10).TrimEnd({vbCr, vbLf}) 'separator
+                    CboSam_Datalen.Text = Mid(dummy, 10).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 8), "PARITY: ", vbTextCompare) = 0 Then
-                    CboSam_Parity.Text = Mid(dummy, 9).TrimEnd({vbCr, vbLf}) 'separator
+                    CboSam_Parity.Text = Mid(dummy, 9).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 8), "PINGIP: ", vbTextCompare) = 0 Then
-                    TxtSam_PingIP.Text = Mid(dummy, 9).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_PingIP.Text = Mid(dummy, 9).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 12), "POLLPERIOD: ", vbTextCompare) = 0 Then
-                    TxtSam_PingPeriod.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_PingPeriod.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 13), "RESETPERIOD: ", vbTextCompare) = 0 Then
-                    TxtSamPeriodicReset.Text = Mid(dummy, 14).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSamPeriodicReset.Text = Mid(dummy, 14).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 12), "SBREAKTIME: ", vbTextCompare) = 0 Then
-                    TxtSam_SerialBreakTime.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SerialBreakTime.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 12), "MBREAKTIME: ", vbTextCompare) = 0 Then
-                    TxtSam_ModemBreakTime.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_ModemBreakTime.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 9), "SAMMODE: ", vbTextCompare) = 0 Then
                     Dim lrc As String
-                    lrc = Mid(dummy, 10).TrimEnd({vbCr, vbLf}) 'separator
+                    lrc = Mid(dummy, 10).TrimEnd(vbCr, vbLf) 'separator
                     ' Values other than "0", "1" or "2" leave the mode radio buttons unchanged.
                     Select Case lrc
                         Case "0"
@@ -123,34 +123,34 @@ Partial Public Class frmFullParameters
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 12), "DDNSSERVER: ", vbTextCompare) = 0 Then
-                    CboDDNSServer.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    CboDDNSServer.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "DDNSHOST: ", vbTextCompare) = 0 Then
-                    TxtSam_DDNSHost.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_DDNSHost.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 14), "DDNSUSERNAME: ", vbTextCompare) = 0 Then
-                    TxtSam_DDNSUsername.Text = Mid(dummy, 15).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_DDNSUsername.Text = Mid(dummy, 15).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 14), "DDNSPASSWORD: ", vbTextCompare) = 0 Then
-                    TxtSam_DDNSPassword.Text = Mid(dummy, 15).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_DDNSPassword.Text = Mid(dummy, 15).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 12), "DDNSSTRING: ", vbTextCompare) = 0 Then
-                    TxtSam_DDNSStr.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_DDNSStr.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "DDNSAUTH: ", vbTextCompare) = 0 Then
-                    TxtSam_DDNSAuth.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_DDNSAuth.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 11), "DDNSAGENT: ", vbTextCompare) = 0 Then
-                    TxtSam_DDNSAgent.Text = Mid(dummy, 12).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_DDNSAgent.Text = Mid(dummy, 12).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 8), "PDNSIP: ", vbTextCompare) = 0 Then
-                    TxtSam_PDNSIP.Text = Mid(dummy, 9).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_PDNSIP.Text = Mid(dummy, 9).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 8), "SDNSIP: ", vbTextCompare) = 0 Then
-                    TxtSam_SDNSIP.Text = Mid(dummy, 9).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SDNSIP.Text = Mid(dummy, 9).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 8), "DNSTTL: ", vbTextCompare) = 0 Then
-                    TxtSam_DNSTTL.Text = Mid(dummy, 9).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_DNSTTL.Text = Mid(dummy, 9).TrimEnd(vbCr, vbLf) 'separator
                     ' DNSTTL also ends the loop after this line.
                     timer100ms = 0
                 End If
@@ -163,16 +163,16 @@ Partial Public Class frmFullParameters
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 11), "REMOTEIP1: ", vbTextCompare) = 0 Then
-                    TxtSam_SenderIP1.Text = Mid(dummy, 12).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SenderIP1.Text = Mid(dummy, 12).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 11), "REMOTEIP2: ", vbTextCompare) = 0 Then
-                    TxtSam_SenderIP2.Text = Mid(dummy, 12).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SenderIP2.Text = Mid(dummy, 12).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 11), "REMOTEIP3: ", vbTextCompare) = 0 Then
-                    TxtSam_SenderIP3.Text = Mid(dummy, 12).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SenderIP3.Text = Mid(dummy, 12).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 11), "REMOTEIP4: ", vbTextCompare) = 0 Then
-                    TxtSam_SenderIP4.Text = Mid(dummy, 12).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SenderIP4.Text = Mid(dummy, 12).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "SMSBLOCK: ", vbTextCompare) = 0 Then
                     Select Case Mid(dummy, 11, 1)
@@ -183,16 +183,16 @@ Partial Public Class frmFullParameters
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 12), "REMOTESMS1: ", vbTextCompare) = 0 Then
-                    TxtSam_SMS1.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SMS1.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 12), "REMOTESMS2: ", vbTextCompare) = 0 Then
-                    TxtSam_SMS2.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SMS2.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 12), "REMOTESMS3: ", vbTextCompare) = 0 Then
-                    TxtSam_SMS3.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SMS3.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 12), "REMOTESMS4: ", vbTextCompare) = 0 Then
-                    TxtSam_SMS4.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SMS4.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 11), "DIALBLOCK: ", vbTextCompare) = 0 Then
                     Select Case Mid(dummy, 12, 1)
@@ -203,16 +203,16 @@ Partial Public Class frmFullParameters
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 13), "REMOTEDIAL1: ", vbTextCompare) = 0 Then
-                    TxtSam_Dial1.Text = Mid(dummy, 14).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_Dial1.Text = Mid(dummy, 14).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 13), "REMOTEDIAL2: ", vbTextCompare) = 0 Then
-                    TxtSam_Dial2.Text = Mid(dummy, 14).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_Dial2.Text = Mid(dummy, 14).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 13), "REMOTEDIAL3: ", vbTextCompare) = 0 Then
-                    TxtSam_Dial3.Text = Mid(dummy, 14).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_Dial3.Text = Mid(dummy, 14).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 13), "REMOTEDIAL4: ", vbTextCompare) = 0 Then
-                    TxtSam_Dial4.Text = Mid(dummy, 14).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_Dial4.Text = Mid(dummy, 14).TrimEnd(vbCr, vbLf) 'separator
                     ' REMOTEDIAL4 also ends the loop after this line.
                     timer100ms = 0
                 End If
@@ -225,12 +225,12 @@ Partial Public Class frmFullParameters
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 11), "LOGINNAME: ", vbTextCompare) = 0 Then
-                    TxtNewLoginUsername.Text = Mid(dummy, 12).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtNewLoginUsername.Text = Mid(dummy, 12).TrimEnd(vbCr, vbLf) 'separator
                     ' Both login username fields receive the same value.
                     TxtLoginUsername.Text = TxtNewLoginUsername.Text
                 End If
                 If StrComp(Mid(dummy, 1, 15), "LOGINPASSWORD: ", vbTextCompare) = 0 Then
-                    TxtNewLoginPassword.Text = Mid(dummy, 16).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtNewLoginPassword.Text = Mid(dummy, 16).TrimEnd(vbCr, vbLf) 'separator
                     ' Both login password fields receive the same value.
                     TxtLoginPassword.Text = TxtNewLoginPassword.Text
                 End If
@@ -243,27 +243,27 @@ Partial Public Class frmFullParameters
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 14), "LOGINTIMEOUT: ", vbTextCompare) = 0 Then
-                    TxtSam_LoginTimeOut.Text = Mid(dummy, 15).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_LoginTimeOut.Text = Mid(dummy, 15).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 17), "SESSIONIDLETIME: ", vbTextCompare) = 0 Then
-                    TxtSam_SessionIdleTime.Text = Mid(dummy, 18).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSam_SessionIdleTime.Text = Mid(dummy, 18).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 10), "LGSMSMSG: ", vbTextCompare) = 0 Then
-                    TxtSamLGSMSMsg.Text = Mid(dummy, 11).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSamLGSMSMsg.Text = Mid(dummy, 11).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 9), "LGSMSNO: ", vbTextCompare) = 0 Then
-                    TxtSamLGSMSNo.Text = Mid(dummy, 10).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSamLGSMSNo.Text = Mid(dummy, 10).TrimEnd(vbCr, vbLf) 'separator
                     ' LGSMSNO also ends the loop. LGSMSDELAY or PPPAUTH lines that come after it
                     ' in the buffer are not read in this call.
                     timer100ms = 0
                 End If
                 If StrComp(Mid(dummy, 1, 12), "LGSMSDELAY: ", vbTextCompare) = 0 Then
-                    TxtSamLGSmsDelay.Text = Mid(dummy, 13).TrimEnd({vbCr, vbLf}) 'separator
+                    TxtSamLGSmsDelay.Text = Mid(dummy, 13).TrimEnd(vbCr, vbLf) 'separator
                 End If
                 If StrComp(Mid(dummy, 1, 9), "PPPAUTH: ", vbTextCompare) = 0 Then
                     ' A value other than "PAP" or "CHAP" leaves both radio buttons unchanged.
-                    If Mid(dummy, 10).TrimEnd({vbCr, vbLf}) = "PAP" Then RadioButtonPAP.Checked = True 'separator
-                    If Mid(dummy, 10).TrimEnd({vbCr, vbLf}) = "CHAP" Then RadioButtonCHAP.Checked = True 'separator
+                    If Mid(dummy, 10).TrimEnd(vbCr, vbLf) = "PAP" Then RadioButtonPAP.Checked = True 'separator
+                    If Mid(dummy, 10).TrimEnd(vbCr, vbLf) = "CHAP" Then RadioButtonCHAP.Checked = True 'separator
                 End If
             End If
         End While

@@ -83,7 +83,7 @@ Public Class frmSam
         Loop While Loc <> 0
 
 
-        Dim StartPos As Long
+        Dim StartPos As Integer
         StartPos = 1
         ' Line feeds are removed first so an incoming CR+LF does not become CR+LF+LF.
         Do ' delete LF
@@ -221,7 +221,7 @@ Public Class frmSam
     End Sub
 
     Private Sub ATToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ATToolStripMenuItem.Click
-        frmAT.show()
+        frmRemoteAT.show()
     End Sub
 
     Private Sub SystemSetupToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SystemSetupToolStripMenuItem.Click
