@@ -192,6 +192,8 @@ Public Class frmSam
    
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If timer100ms > 0 Then timer100ms = timer100ms - 1
+        ' Mono's SerialPort never raises DataReceived, so waiting bytes are handed to it here.
+        If SamSerialPort.IsOpen AndAlso SamSerialPort.BytesToRead > 0 Then SamSerialPort_DataReceived(SamSerialPort, Nothing)
     End Sub
 
     Private Sub DotaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DotaToolStripMenuItem.Click
