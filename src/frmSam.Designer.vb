@@ -26,6 +26,7 @@ Partial Class frmSam
         Me.ComportToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ParametersToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DotaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CSQToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SystemSetupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ProgramStringToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -48,7 +49,7 @@ Partial Class frmSam
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ModemToolStripMenuItem, Me.ATToolStripMenuItem, Me.ComportToolStripMenuItem, Me.ParametersToolStripMenuItem, Me.DotaToolStripMenuItem, Me.SystemSetupToolStripMenuItem, Me.ProgramStringToolStripMenuItem, Me.HelpToolStripMenuItem, Me.ExitToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ModemToolStripMenuItem, Me.ATToolStripMenuItem, Me.ComportToolStripMenuItem, Me.ParametersToolStripMenuItem, Me.DotaToolStripMenuItem, Me.CSQToolStripMenuItem, Me.SystemSetupToolStripMenuItem, Me.ProgramStringToolStripMenuItem, Me.HelpToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(876, 24)
@@ -87,6 +88,13 @@ Partial Class frmSam
         Me.DotaToolStripMenuItem.Name = "DotaToolStripMenuItem"
         Me.DotaToolStripMenuItem.Size = New System.Drawing.Size(88, 20)
         Me.DotaToolStripMenuItem.Text = "Firmware&Update"
+        '
+        'CSQToolStripMenuItem
+        '
+        Me.CSQToolStripMenuItem.Name = "CSQToolStripMenuItem"
+        Me.CSQToolStripMenuItem.Size = New System.Drawing.Size(73, 20)
+        Me.CSQToolStripMenuItem.Text = "CS&Q"
+        Me.CSQToolStripMenuItem.ToolTipText = "CSQ signal bar"
         '
         'SystemSetupToolStripMenuItem
         '
@@ -226,6 +234,7 @@ Partial Class frmSam
     Public WithEvents SamSerialPort As System.IO.Ports.SerialPort
     Friend WithEvents TxtTerm As System.Windows.Forms.TextBox
     Friend WithEvents DotaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CSQToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusStripDCD As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel

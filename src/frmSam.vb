@@ -14,7 +14,7 @@ Public Class frmSam
         ' Registry defaults are enum numbers: parity 0 is None, stop bits 1 is One, handshake 2 is
         ' RequestToSend.
         SamSerialPort.Parity = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LocalParity", 0)
-        SamSerialPort.Handshake = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LocalHandShake", 2)
+        SamSerialPort.Handshake = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LocalHandshake", 2)
         SamRTCPCmdPort = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "RTCPCmdPort", "11111")
         SamRUDPCmdPort = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "RUDPCmdPort", "22222")
         SamLUDPCmdPort = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LUDPCmdPort", "22222")
@@ -224,6 +224,10 @@ Public Class frmSam
 
     Private Sub ATToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ATToolStripMenuItem.Click
         frmRemoteAT.show()
+    End Sub
+
+    Private Sub CSQToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CSQToolStripMenuItem.Click
+        frmCSQ.Show()
     End Sub
 
     Private Sub SystemSetupToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SystemSetupToolStripMenuItem.Click
