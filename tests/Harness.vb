@@ -88,8 +88,8 @@ Friend Module Harness
     End Function
 
     ''' <summary>
-    ''' Runs the action on the next open form whose type name is given (a modal dialog, a message
-    ''' box "MessageBoxForm" or an input box), from inside its modal loop.
+    ''' Runs the action on the next open form whose type name or title is given (a modal dialog, a
+    ''' message box "MessageBoxForm" or an input box by its title), from inside its modal loop.
     ''' </summary>
     Public Sub WhenShown(typeName As String, action As Action(Of Form))
         Pending.Add(New KeyValuePair(Of String, Action(Of Form))(typeName, action))
@@ -101,8 +101,8 @@ Friend Module Harness
     End Sub
 
     ''' <summary>Fills the next input box and presses OK, or Cancel when text is Nothing.</summary>
-    Public Sub AnswerInput(text As String)
-        WhenShown("InputBox", Sub(f)
+    Public Sub AnswerInput(title As String, text As String)
+        WhenShown(title, Sub(f)
                                   If text Is Nothing Then
                                       Press(f, "Cancel")
                                   Else
@@ -116,6 +116,14 @@ Friend Module Harness
         AllControls(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
     End Sub
 
+    '''<summary>Types the text into the control as key presses, as a user at the keyboard does.</summary>
+    Public Sub TypeKeys(target As Control, text As String)
+        Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each c In text
+            onKeyPress.Invoke(target, {New KeyPressEventArgs(c)})
+        Next
+    End Sub
+
     Public Function AllControls(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
@@ -124,7 +132,7 @@ Friend Module Harness
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible OrElse f.Tag Is "answered" Then Continue For
             Dim typeName = f.GetType().Name
-            Dim handler = Pending.FirstOrDefault(Function(p) typeName.Contains(p.Key))
+            Dim handler = Pending.FirstOrDefault(Function(p) typeName.Contains(p.Key) OrElse f.Text = p.Key)
             If handler.Value IsNot Nothing Then
                 Pending.Remove(handler)
                 f.Tag = "answered"
@@ -172,12 +180,15 @@ Public Class Stub
     Public ReadOnly Number As String = "0123456789"
     Public ReadOnly Address As String = "127.0.0.2"
     Public ReadOnly Image As String = Link & ".image"
+    Public ReadOnly Carrier As String = Link & ".carrier"
     Public ReadOnly Output As New List(Of String)
     Private ReadOnly Proc As Process
 
     Public Sub New(ParamArray extra() As String)
         Dim args = {"--link", Link, "--address", Address, "--tcp", CStr(TcpPort), "--udp", CStr(UdpPort),
-                    "--number", Number, "--image", Image}.Concat(extra)
+                    "--number", Number, "--image", Image, "--carrier", Carrier}.Concat(extra)
+        ' The serial-line shim in this process reports carrier detect from the same flag file.
+        Environment.SetEnvironmentVariable("SAM3T_CARRIER", Carrier)
         Dim info As New ProcessStartInfo("mono", RepoPath("stubs", "Sam3tStub", "bin", "Debug", "net48", "Sam3tStub.exe") & " " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         Proc = Process.Start(info)
