@@ -20,6 +20,7 @@ Friend Module Harness
     ''' <summary>Handlers for the next dialogs that open: the first one whose type matches runs.</summary>
     Private ReadOnly Pending As New List(Of KeyValuePair(Of String, Action(Of Form)))
     Private WithEvents Watch As System.Windows.Forms.Timer
+    Private HandlerFailure As Exception
 
     Public ReadOnly Property Forms As Global.SAM3TTERMINAL.My.MyProject.MyForms
         Get
@@ -45,8 +46,10 @@ Friend Module Harness
                      Try
                          Messages.Clear()
                          Pending.Clear()
+                         HandlerFailure = Nothing
                          If Watch Is Nothing Then Watch = New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
                          body()
+                         If HandlerFailure IsNot Nothing Then Throw HandlerFailure
                      Catch ex As Exception
                          failure = ex
                      Finally
@@ -137,7 +140,14 @@ Friend Module Harness
                 Pending.Remove(handler)
                 f.Tag = "answered"
                 If typeName.Contains("MessageBox") Then Messages.Add(MessageText(f))
-                handler.Value.Invoke(f)
+                ' The handler runs after this tick, so a message box it raises is answered too.
+                f.BeginInvoke(New Action(Sub()
+                                             Try
+                                                 handler.Value.Invoke(f)
+                                             Catch ex As Exception
+                                                 If HandlerFailure Is Nothing Then HandlerFailure = ex
+                                             End Try
+                                         End Sub))
             ElseIf typeName.Contains("MessageBox") Then
                 ' Unasked message boxes are noted and closed with their first button.
                 f.Tag = "answered"
