@@ -203,10 +203,8 @@ Public Class Session
             Case u = "AT$RESET"
                 LoggedIn = False : challenge = False : Echo = True
                 Return L("SAM Reset...") & OK
-            ' Firmware commands (frmDota) go here: AT$GETSAMMEMMAP, AT$DOWNLOADPROGRAM=<size>,<addr>,
-            ' AT$PROGRAMDATA=<n> (then ReadRaw(n, ...)) and AT$INSTALLDOWNLOAD; Program.Settings.Image
-            ' names the file for the installed image.
-            Case Else : Return ERR
+            ' The firmware commands (frmDota) are in Firmware.vb.
+            Case Else : Return If(FirmwareCommand(u), ERR)
         End Select
     End Function
 
