@@ -5,7 +5,7 @@
 Imports System.Runtime.InteropServices
 
 Public Class SerialLink
-    Private Enum Mode
+    Private Enum LineMode
         Local     ' commands for the local unit
         Data      ' in a call, data mode: only AT$CSDREMOTEREQUESTON is taken (by the remote unit)
         Remote    ' in a call, lines go to the remote unit
@@ -18,10 +18,11 @@ Public Class SerialLink
     Private ReadOnly local As Session
     Private ReadOnly smsSession As Session     ' the remote unit's session for our messages
     Private call_ As Session                   ' the remote unit's session for the call, Nothing when no call
-    Private mode As Mode = Mode.Local
-    Private onlineMode As Mode = Mode.Data
+    Private mode As LineMode = LineMode.Local
+    Private onlineMode As LineMode = LineMode.Data
     Private ReadOnly dataLine As New StringBuilder
-    Private smsTo As String, ReadOnly smsText As New StringBuilder, smsRef As Integer
+    Private smsTo As String, smsRef As Integer
+    Private ReadOnly smsText As New StringBuilder
     Private escCount As Integer, plusCount As Integer
     Private lastRx As DateTime = DateTime.MinValue, plusDue As DateTime = DateTime.MaxValue
     Private fd As Integer
@@ -35,26 +36,26 @@ Public Class SerialLink
 
     ' Opens the pty master, sets the slave raw at our speed and links it at --link.
     Public Sub Open()
-        fd = posix_openpt(O_RDWR Or O_NOCTTY)
-        If fd < 0 OrElse grantpt(fd) <> 0 OrElse unlockpt(fd) <> 0 Then Throw New IOException("posix_openpt failed")
-        fcntl(fd, F_SETFL, O_NONBLOCK)
-        Dim slave = Marshal.PtrToStringAnsi(ptsname(fd))
-        Dim sfd = open(slave, O_RDWR Or O_NOCTTY)
+        fd = c_posix_openpt(O_RDWR Or O_NOCTTY)
+        If fd < 0 OrElse c_grantpt(fd) <> 0 OrElse c_unlockpt(fd) <> 0 Then Throw New IOException("posix_openpt failed")
+        c_fcntl(fd, F_SETFL, O_NONBLOCK)
+        Dim slave = Marshal.PtrToStringAnsi(c_ptsname(fd))
+        Dim sfd = c_open(slave, O_RDWR Or O_NOCTTY)
         If sfd >= 0 Then
             Dim t(63) As Byte
-            If tcgetattr(sfd, t) = 0 Then
-                cfmakeraw(t) : cfsetispeed(t, SpeedCode(s.Speed)) : cfsetospeed(t, SpeedCode(s.Speed))
-                tcsetattr(sfd, 0, t)
+            If c_tcgetattr(sfd, t) = 0 Then
+                c_cfmakeraw(t) : c_cfsetispeed(t, SpeedCode(s.Speed)) : c_cfsetospeed(t, SpeedCode(s.Speed))
+                c_tcsetattr(sfd, 0, t)
             End If
-            close(sfd)
+            c_close(sfd)
         End If
         Dim linkTarget(1023) As Byte
-        If readlink(s.Link, linkTarget, 1024) >= 0 Then
-            unlink(s.Link)
+        If c_readlink(s.Link, linkTarget, New IntPtr(1024)).ToInt64() >= 0 Then
+            c_unlink(s.Link)
         ElseIf File.Exists(s.Link) OrElse Directory.Exists(s.Link) Then
             Throw New IOException(s.Link & " exists and is not a symbolic link")
         End If
-        If symlink(slave, s.Link) <> 0 Then Throw New IOException("cannot link " & s.Link & " to " & slave)
+        If c_symlink(slave, s.Link) <> 0 Then Throw New IOException("cannot link " & s.Link & " to " & slave)
         Program.Say("pty: " & slave & " linked at " & s.Link)
         Dim t1 As New Thread(AddressOf Run) With {.IsBackground = True}
         t1.Start()
@@ -65,9 +66,9 @@ Public Class SerialLink
         Dim pfd(0) As PollFd
         Do
             pfd(0).fd = fd : pfd(0).events = POLLIN : pfd(0).revents = 0
-            Dim r = poll(pfd, 1, 100)
+            Dim r = c_poll(pfd, 1, 100)
             If r > 0 AndAlso (pfd(0).revents And POLLIN) <> 0 Then
-                Dim n = read(fd, buf, New IntPtr(buf.Length)).ToInt32()
+                Dim n = c_read(fd, buf, New IntPtr(buf.Length)).ToInt32()
                 If n > 0 Then
                     Chunk(buf, n)
                 Else
@@ -83,8 +84,8 @@ Public Class SerialLink
     ' The speed the program's port is set to, as the termios speed code.
     Private Function PortSpeedOk() As Boolean
         Dim t(63) As Byte
-        If tcgetattr(fd, t) <> 0 Then Return False
-        Dim sp = cfgetispeed(t)
+        If c_tcgetattr(fd, t) <> 0 Then Return False
+        Dim sp = c_cfgetispeed(t)
         Return sp = SpeedCode(s.Speed) OrElse sp = CUInt(s.Speed)
     End Function
 
@@ -124,26 +125,26 @@ Public Class SerialLink
         Dim now = DateTime.UtcNow
         Dim quiet = now - lastRx
         lastRx = now
-        If mode = Mode.Local AndAlso local.InRaw Then Return local.FeedByte(b)
-        If mode = Mode.Remote AndAlso call_.InRaw Then Return call_.FeedByte(b)
+        If mode = LineMode.Local AndAlso local.InRaw Then Return local.FeedByte(b)
+        If mode = LineMode.Remote AndAlso call_.InRaw Then Return call_.FeedByte(b)
         ' +++ with a quiet time before it; the escape happens after a quiet time (see Run).
         plusDue = DateTime.MaxValue
-        If b = 43 AndAlso mode <> Mode.SmsText Then
+        If b = 43 AndAlso mode <> LineMode.SmsText Then
             If plusCount = 0 Then plusCount = If(quiet >= Guard, 1, 0) Else plusCount = If(plusCount < 3, plusCount + 1, 0)
             If plusCount = 3 Then plusDue = now + Guard
         Else
             plusCount = 0
         End If
         If b = 27 Then
-            If mode = Mode.SmsText Then mode = Mode.Local : Return Session.OK ' ESC cancels the message
+            If mode = LineMode.SmsText Then mode = LineMode.Local : Return Session.OK ' ESC cancels the message
             escCount += 1
             If escCount < 3 OrElse call_ Is Nothing Then Return ""
-            escCount = 0 : mode = Mode.Remote : call_.ResetLine()
+            escCount = 0 : mode = LineMode.Remote : call_.ResetLine()
             Return Session.L("Switched Remote AT Command Mode") & Session.OK
         End If
         escCount = 0
         Select Case mode
-            Case Mode.SmsText
+            Case LineMode.SmsText
                 If b = 26 Then Return SendSms()
                 If b = 8 Then
                     If smsText.Length > 0 Then smsText.Length -= 1
@@ -151,12 +152,12 @@ Public Class SerialLink
                     smsText.Append(ChrW(b))
                 End If
                 Return If(local.Echo, ChrW(b).ToString(), "")
-            Case Mode.Data
+            Case LineMode.Data
                 If b = 13 Then
                     Dim cmd = dataLine.ToString().Trim()
                     dataLine.Clear()
                     If cmd.ToUpperInvariant() <> "AT$CSDREMOTEREQUESTON" Then Return ""
-                    mode = Mode.Remote : onlineMode = Mode.Remote
+                    mode = LineMode.Remote : onlineMode = LineMode.Remote
                     Return call_.Execute(cmd)
                 ElseIf b = 8 Then
                     If dataLine.Length > 0 Then dataLine.Length -= 1
@@ -164,8 +165,8 @@ Public Class SerialLink
                     dataLine.Append(ChrW(b))
                 End If
                 Return ""
-            Case Mode.Remote
-                onlineMode = Mode.Remote
+            Case LineMode.Remote
+                onlineMode = LineMode.Remote
                 Return call_.FeedByte(b)
             Case Else
                 Dim echo = If(local.Echo, ChrW(b).ToString(), "")
@@ -181,7 +182,7 @@ Public Class SerialLink
             local.ResetLine() : dataLine.Clear()
             If call_ IsNot Nothing Then
                 call_.ResetLine()
-                If mode <> Mode.SmsText Then mode = Mode.Local
+                If mode <> LineMode.SmsText Then mode = LineMode.Local
                 answer = Session.OK
             End If
         End SyncLock
@@ -195,7 +196,7 @@ Public Class SerialLink
             If call_ IsNot Nothing Then Return Session.ERR
             If number = "" OrElse number <> Digits(s.Number) Then Return Session.L("NO CARRIER")
             call_ = New Session(remote, False) With {.Hangup = AddressOf EndCall}
-            mode = Mode.Data : onlineMode = Mode.Data : dataLine.Clear()
+            mode = LineMode.Data : onlineMode = LineMode.Data : dataLine.Clear()
             Try
                 File.WriteAllText(s.Carrier, "call " & number & vbLf)
             Catch ex As Exception
@@ -214,7 +215,7 @@ Public Class SerialLink
         End If
         If u.StartsWith("AT+CMGS=") Then
             smsTo = Digits(line.Substring(8))
-            smsText.Clear() : mode = Mode.SmsText
+            smsText.Clear() : mode = LineMode.SmsText
             Return vbCrLf & "> "
         End If
         If u.StartsWith("AT+CMGF") OrElse u.StartsWith("AT+CNMI") Then Return Session.OK
@@ -227,7 +228,7 @@ Public Class SerialLink
 
     Private Sub EndCall()
         call_ = Nothing
-        If mode <> Mode.SmsText Then mode = Mode.Local
+        If mode <> LineMode.SmsText Then mode = LineMode.Local
         plusDue = DateTime.MaxValue : plusCount = 0 : escCount = 0
         Try
             File.Delete(s.Carrier)
@@ -238,7 +239,7 @@ Public Class SerialLink
     ' Ctrl-Z: the message is sent. One to the remote unit is run there as a command line, and its
     ' answer comes back a little later as an incoming message.
     Private Function SendSms() As String
-        mode = Mode.Local
+        mode = LineMode.Local
         smsRef = (smsRef + 1) Mod 256
         Dim text = smsText.ToString(), number = smsTo
         If number <> "" AndAlso number = Digits(s.Number) Then
@@ -263,7 +264,7 @@ Public Class SerialLink
             Do While off < data.Length AndAlso tries < 200
                 Dim part(data.Length - off - 1) As Byte
                 Array.Copy(data, off, part, 0, part.Length)
-                Dim n = write(fd, part, New IntPtr(part.Length)).ToInt32()
+                Dim n = c_write(fd, part, New IntPtr(part.Length)).ToInt32()
                 If n > 0 Then off += n Else tries += 1 : Thread.Sleep(10)
             Loop
         End SyncLock
@@ -273,7 +274,7 @@ Public Class SerialLink
         Try
             File.Delete(s.Carrier)
             Dim linkTarget(1023) As Byte
-            If readlink(s.Link, linkTarget, 1024) >= 0 Then unlink(s.Link)
+            If c_readlink(s.Link, linkTarget, New IntPtr(1024)).ToInt64() >= 0 Then c_unlink(s.Link)
         Catch
         End Try
     End Sub
@@ -288,42 +289,42 @@ Public Class SerialLink
         Public events As Short
         Public revents As Short
     End Structure
-    <DllImport("libc", SetLastError:=True)> Private Shared Function posix_openpt(flags As Integer) As Integer
+    <DllImport("libc", EntryPoint:="posix_openpt", SetLastError:=True)> Private Shared Function c_posix_openpt(flags As Integer) As Integer
     End Function
-    <DllImport("libc", SetLastError:=True)> Private Shared Function grantpt(fd As Integer) As Integer
+    <DllImport("libc", EntryPoint:="grantpt", SetLastError:=True)> Private Shared Function c_grantpt(fd As Integer) As Integer
     End Function
-    <DllImport("libc", SetLastError:=True)> Private Shared Function unlockpt(fd As Integer) As Integer
+    <DllImport("libc", EntryPoint:="unlockpt", SetLastError:=True)> Private Shared Function c_unlockpt(fd As Integer) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function ptsname(fd As Integer) As IntPtr
+    <DllImport("libc", EntryPoint:="ptsname")> Private Shared Function c_ptsname(fd As Integer) As IntPtr
     End Function
-    <DllImport("libc", SetLastError:=True)> Private Shared Function open(<MarshalAs(UnmanagedType.LPStr)> path As String, flags As Integer) As Integer
+    <DllImport("libc", EntryPoint:="open", SetLastError:=True)> Private Shared Function c_open(<MarshalAs(UnmanagedType.LPStr)> path As String, flags As Integer) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function close(fd As Integer) As Integer
+    <DllImport("libc", EntryPoint:="close")> Private Shared Function c_close(fd As Integer) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function fcntl(fd As Integer, cmd As Integer, arg As Integer) As Integer
+    <DllImport("libc", EntryPoint:="fcntl")> Private Shared Function c_fcntl(fd As Integer, cmd As Integer, arg As Integer) As Integer
     End Function
-    <DllImport("libc", SetLastError:=True)> Private Shared Function read(fd As Integer, buf As Byte(), count As IntPtr) As IntPtr
+    <DllImport("libc", EntryPoint:="read", SetLastError:=True)> Private Shared Function c_read(fd As Integer, buf As Byte(), count As IntPtr) As IntPtr
     End Function
-    <DllImport("libc", SetLastError:=True)> Private Shared Function write(fd As Integer, buf As Byte(), count As IntPtr) As IntPtr
+    <DllImport("libc", EntryPoint:="write", SetLastError:=True)> Private Shared Function c_write(fd As Integer, buf As Byte(), count As IntPtr) As IntPtr
     End Function
-    <DllImport("libc", SetLastError:=True)> Private Shared Function poll(<[In], Out> fds As PollFd(), nfds As UInteger, timeout As Integer) As Integer
+    <DllImport("libc", EntryPoint:="poll", SetLastError:=True)> Private Shared Function c_poll(<[In], Out> fds As PollFd(), nfds As UInteger, timeout As Integer) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function tcgetattr(fd As Integer, <Out> termios As Byte()) As Integer
+    <DllImport("libc", EntryPoint:="tcgetattr")> Private Shared Function c_tcgetattr(fd As Integer, <Out> termios As Byte()) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function tcsetattr(fd As Integer, action As Integer, termios As Byte()) As Integer
+    <DllImport("libc", EntryPoint:="tcsetattr")> Private Shared Function c_tcsetattr(fd As Integer, action As Integer, termios As Byte()) As Integer
     End Function
-    <DllImport("libc")> Private Shared Sub cfmakeraw(<[In], Out> termios As Byte())
+    <DllImport("libc", EntryPoint:="cfmakeraw")> Private Shared Sub c_cfmakeraw(<[In], Out> termios As Byte())
     End Sub
-    <DllImport("libc")> Private Shared Function cfsetispeed(<[In], Out> termios As Byte(), speed As UInteger) As Integer
+    <DllImport("libc", EntryPoint:="cfsetispeed")> Private Shared Function c_cfsetispeed(<[In], Out> termios As Byte(), speed As UInteger) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function cfsetospeed(<[In], Out> termios As Byte(), speed As UInteger) As Integer
+    <DllImport("libc", EntryPoint:="cfsetospeed")> Private Shared Function c_cfsetospeed(<[In], Out> termios As Byte(), speed As UInteger) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function cfgetispeed(termios As Byte()) As UInteger
+    <DllImport("libc", EntryPoint:="cfgetispeed")> Private Shared Function c_cfgetispeed(termios As Byte()) As UInteger
     End Function
-    <DllImport("libc")> Private Shared Function symlink(<MarshalAs(UnmanagedType.LPStr)> target As String, <MarshalAs(UnmanagedType.LPStr)> linkpath As String) As Integer
+    <DllImport("libc", EntryPoint:="symlink")> Private Shared Function c_symlink(<MarshalAs(UnmanagedType.LPStr)> target As String, <MarshalAs(UnmanagedType.LPStr)> linkpath As String) As Integer
     End Function
-    <DllImport("libc")> Private Shared Function readlink(<MarshalAs(UnmanagedType.LPStr)> path As String, buf As Byte(), size As IntPtr) As IntPtr
+    <DllImport("libc", EntryPoint:="readlink")> Private Shared Function c_readlink(<MarshalAs(UnmanagedType.LPStr)> path As String, buf As Byte(), size As IntPtr) As IntPtr
     End Function
-    <DllImport("libc")> Private Shared Function unlink(<MarshalAs(UnmanagedType.LPStr)> path As String) As Integer
+    <DllImport("libc", EntryPoint:="unlink")> Private Shared Function c_unlink(<MarshalAs(UnmanagedType.LPStr)> path As String) As Integer
     End Function
 End Class
