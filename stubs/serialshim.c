@@ -4,6 +4,8 @@
  * Preloaded with LD_PRELOAD, this answers TIOCMGET, TIOCMSET, TIOCMBIS and TIOCMBIC for a
  * terminal that refuses them: DTR and RTS are kept as set, DSR and CTS are on, and carrier detect
  * is on while the stand-in's flag file (SAM3T_CARRIER, default /tmp/sam3t-carrier) exists.
+ * A pseudo-terminal also drops parity and data bits other than 8, and glibc's tcsetattr then
+ * fails with EINVAL although the rest was set: that is taken as done, as a serial line would.
  * Build: gcc -shared -fPIC -o libserialshim.so serialshim.c -ldl */
 #define _GNU_SOURCE
 #include <dlfcn.h>
@@ -12,6 +14,7 @@
 #include <stdlib.h>
 #include <unistd.h>
 #include <sys/ioctl.h>
+#include <termios.h>
 
 static int lines = TIOCM_DTR | TIOCM_RTS;
 
@@ -48,4 +51,15 @@ int ioctl(int fd, unsigned long request, ...)
         return 0;
     }
     return rc;
+}
+
+int tcsetattr(int fd, int when, const struct termios *t)
+{
+    static int (*real_tcsetattr)(int, int, const struct termios *);
+    int rc;
+
+    if (!real_tcsetattr)
+        real_tcsetattr = (int (*)(int, int, const struct termios *))dlsym(RTLD_NEXT, "tcsetattr");
+    rc = real_tcsetattr(fd, when, t);
+    return rc != 0 && errno == EINVAL && isatty(fd) ? 0 : rc;
 }

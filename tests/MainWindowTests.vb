@@ -128,6 +128,10 @@ Public Class MainWindowTests
                       Assert.True(WaitFor(Function() main.StatusStripDCD.Text = "Off", 5))
                       TypeKeys(main.TxtTerm, "ATD" & stub.Number & vbCr)
                       Assert.True(WaitFor(Function() main.StatusStripDCD.Text = "On", 8), main.TxtTerm.Text)
+                      ' +++ with quiet around it returns to the modem's commands, then ATH hangs up.
+                      Pause(1)
+                      TypeKeys(main.TxtTerm, "+++")
+                      Pause(1)
                       TypeKeys(main.TxtTerm, "ATH" & vbCr)
                       Assert.True(WaitFor(Function() main.StatusStripDCD.Text = "Off", 8), main.TxtTerm.Text)
                       main.ExitToolStripMenuItem.PerformClick()
