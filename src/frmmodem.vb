@@ -65,9 +65,8 @@ Friend Class frmmodem
         CancelDetect = False
 
         Dim speedchoice As Integer
-        ' Speeds are tried in array order from index 0 through 5, and the first nonzero result
-        ' stops the search.
-        For speedchoice = 0 To 5
+        ' Speeds are tried in array order, and the first nonzero result stops the search.
+        For speedchoice = 0 To 6
             If CancelDetect = True Then
                 Exit Sub
             End If
@@ -217,7 +216,7 @@ step_detect_end:
         Do Until (timeout Or (NoATetryCount = 3))
             timer100ms = 5
             UARTInbuff = ""
-            Do Until (timeout Or timer100ms = 0)
+            Do Until (timeout Or timer100ms = 0 Or CancelDetect = True)
 
                 ' DoEvents lets Timer1 tick. Without it timer100ms never reaches 0 and this wait
                 ' never ends.
