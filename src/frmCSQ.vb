@@ -112,9 +112,9 @@ no_username_password:
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before the send so a fast reply is not missed.
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            PSDInbuff = ""
             UDPSocket.SendTo(writebuff, 0, writebuff.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
-            PSDInbuff = ""
             Dim ok As Boolean = False
             While Not (ok Or timer100ms = 0)
                 Application.DoEvents()
@@ -145,9 +145,9 @@ no_username_password:
                 ' TCP commands end with CR LF, while the serial command in this routine ends with
                 ' CR only.
                 Dim writebuff() As Byte = Encoding.ASCII.GetBytes(s + vbCr + vbLf)
+                PSDInbuff = ""
                 TCPClientSocket.Send(writebuff, 0, writebuff.Length, SocketFlags.None)
                 timer100ms = 50
-                PSDInbuff = ""
                 Dim ok As Boolean = False
                 While Not (ok Or timer100ms = 0)
                     Application.DoEvents()
@@ -934,9 +934,9 @@ ignore:
     ''' </summary>
     Function asktcp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim writebuff() As Byte = Encoding.ASCII.GetBytes(atcommand + vbCrLf)
+        PSDInbuff = ""
         TCPClientSocket.Send(writebuff, 0, writebuff.Length, SocketFlags.None)
         timer100ms = 100
-        PSDInbuff = ""
         asktcp_string1 = ""
         Dim i As String
         Dim ok As Boolean = False
@@ -967,9 +967,9 @@ ignore:
         Dim writebuff() As Byte = Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
         UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+        PSDInbuff = ""
         UDPSocket.SendTo(writebuff, 0, writebuff.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
-        PSDInbuff = ""
         askudp_string1 = ""
         Dim i As String
         Dim ok As Boolean = False
