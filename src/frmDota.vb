@@ -1503,10 +1503,10 @@ Public Class frmDota
     Public Function asktcp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim found As Boolean
         Dim buffer() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCrLf)
+        PSDInbuff = ""
         TCPClientSocket.Send(buffer, 0, buffer.Length, Net.Sockets.SocketFlags.None)
 
         timer100ms = 100
-        PSDInbuff = ""
 
         asktcp_string1 = ""
         found = False
@@ -1534,10 +1534,10 @@ Public Class frmDota
         RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), module1.SamRUDPCmdPort)
         UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 
+        PSDInbuff = ""
         UDPSocket.SendTo(buffer, 0, buffer.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
         timer100ms = 100
-        PSDInbuff = ""
 
         askudp_string1 = ""
         found = False
