@@ -858,10 +858,11 @@ DISCONNECTERR:
 
         BUFF = System.Text.Encoding.ASCII.GetBytes(atcommand & Chr(13) & vbLf)
 
+        ' Cleared before sending: the answer is added on the receive thread and may come at once.
+        PSDInbuff = ""
         TCPClientSocket.Send(BUFF, 0, BUFF.Length, SocketFlags.None)
 
         timer100ms = 100
-        PSDInbuff = ""
 
         Dim rx_buff As String
         asktcp_string1 = ""
@@ -890,10 +891,10 @@ DISCONNECTERR:
 
         RemoteUDPEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort) ' Port number for SAM client
         UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+        PSDInbuff = ""
         UDPSocket.SendTo(BUFF, 0, BUFF.Length, SocketFlags.None, RemoteUDPEndPoint)
 
         timer100ms = 100
-        PSDInbuff = ""
 
         Dim rx_buff As String
         askudp_string1 = ""

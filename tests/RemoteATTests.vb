@@ -72,7 +72,7 @@ Public Class RemoteATTests
                       Dim f = OpenAT("CSD")
                       f.TxtSam_Dialno.Text = "0999999999"
                       f.CmdDialNo.PerformClick()
-                      Assert.Contains("NO CARRIER", f.txtOutput.Text & Forms.frmSam.TxtTerm.Text)
+                      Assert.True(WaitFor(Function() f.txtOutput.Text.Contains("NO CARRIER"), 3), f.txtOutput.Text)
                       Assert.True(f.CmdDialNo.Visible AndAlso f.CmdDialNo.Enabled AndAlso f.TxtSam_Dialno.Enabled)
                       f.TxtSam_Dialno.Text = stub.Number
                       f.CmdDialNo.PerformClick()
