@@ -163,7 +163,7 @@ Friend Module Harness
     End Function
 
     Public Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        Dim l As New TcpListener(IPAddress.Any, 0)
         l.Start()
         FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
         l.Stop()
