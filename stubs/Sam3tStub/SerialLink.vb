@@ -1,7 +1,7 @@
 ' Stand-in for the SAM3T modem (a device, not rebuilt), used for running and testing SAM3T Terminal.
 ' SerialLink.vb: the local unit on the serial line (a pseudo-terminal whose slave is linked at
 ' --link) and its GSM side: data calls to the remote unit (ATD, ESC ESC ESC, AT$CSDREMOTEREQUESTON,
-' +++, ATO, ATH) and text messages (AT+CMGS, answered by +CMT:).
+' +++, ATH) and text messages (AT+CMGS, answered by +CMT:).
 Imports System.Runtime.InteropServices
 
 Public Class SerialLink
@@ -19,7 +19,6 @@ Public Class SerialLink
     Private ReadOnly smsSession As Session     ' the remote unit's session for our messages
     Private call_ As Session                   ' the remote unit's session for the call, Nothing when no call
     Private mode As LineMode = LineMode.Local
-    Private onlineMode As LineMode = LineMode.Data
     Private ReadOnly dataLine As New StringBuilder
     Private smsTo As String, smsRef As Integer
     Private ReadOnly smsText As New StringBuilder
@@ -157,7 +156,7 @@ Public Class SerialLink
                     Dim cmd = dataLine.ToString().Trim()
                     dataLine.Clear()
                     If cmd.ToUpperInvariant() <> "AT$CSDREMOTEREQUESTON" Then Return ""
-                    mode = LineMode.Remote : onlineMode = LineMode.Remote
+                    mode = LineMode.Remote
                     Return call_.Execute(cmd)
                 ElseIf b = 8 Then
                     If dataLine.Length > 0 Then dataLine.Length -= 1
@@ -166,7 +165,6 @@ Public Class SerialLink
                 End If
                 Return ""
             Case LineMode.Remote
-                onlineMode = LineMode.Remote
                 Return call_.FeedByte(b)
             Case Else
                 Dim echo = If(local.Echo, ChrW(b).ToString(), "")
@@ -196,7 +194,7 @@ Public Class SerialLink
             If call_ IsNot Nothing Then Return Session.ERR
             If number = "" OrElse number <> Digits(s.Number) Then Return Session.L("NO CARRIER")
             call_ = New Session(remote, False) With {.Hangup = AddressOf EndCall}
-            mode = LineMode.Data : onlineMode = LineMode.Data : dataLine.Clear()
+            mode = LineMode.Data : dataLine.Clear()
             Try
                 File.WriteAllText(s.Carrier, "call " & number & vbLf)
             Catch ex As Exception
@@ -207,11 +205,6 @@ Public Class SerialLink
         If u = "ATH" OrElse u = "ATH0" Then
             EndCall()
             Return Session.OK
-        End If
-        If u = "ATO" OrElse u = "ATO0" Then
-            If call_ Is Nothing Then Return Session.L("NO CARRIER")
-            mode = onlineMode
-            Return Session.L("CONNECT 9600")
         End If
         If u.StartsWith("AT+CMGS=") Then
             smsTo = Digits(line.Substring(8))
