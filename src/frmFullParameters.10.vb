@@ -144,7 +144,7 @@ Partial Public Class frmFullParameters
     End Function
 
     Private Sub TxtTerm_KeyPress(sender As Object,
-                             e As System.Windows.Forms.KeyPressEventArgs)
+                             e As System.Windows.Forms.KeyPressEventArgs) Handles TxtTerm.KeyPress
 
 
         ' *************************************************************************************
