@@ -57,7 +57,7 @@ Partial Public Class frmFullParameters
         TxtSam_RTCPPort.Text = ""
         TxtSam_LTCPPort.Text = ""
         ChkLogModem.Checked = False
-        RadioButtonTCPServer.Select()
+        RadioButtonTCPServer.Checked = True
         TxtSam_RUDPIP.Text = ""
         TxtSam_RUDPPort.Text = ""
         TxtSam_LUDPPort.Text = ""
@@ -94,7 +94,7 @@ Partial Public Class frmFullParameters
         ChkSerialLock.Checked = False
         TxtSam_LoginTimeOut.Text = ""
         TxtSam_SessionIdleTime.Text = ""
-        RadioButtonModem.Select()
+        RadioButtonModem.Checked = True
         TxtSam_ModemBreakTime.Text = ""
         TxtSam_SerialBreakTime.Text = ""
         TxtSam_PDNSIP.Text = ""
@@ -104,7 +104,7 @@ Partial Public Class frmFullParameters
         TxtSamLGSMSMsg.Text = ""
         TxtSamPeriodicReset.Text = ""
         TxtSamLGSmsDelay.Text = ""
-        RadioButtonPAP.Select()
+        RadioButtonPAP.Checked = True
     End Sub
 
     ''' <summary>

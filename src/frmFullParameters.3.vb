@@ -321,8 +321,8 @@ Partial Public Class frmFullParameters
         CboSam_Datalen.Text = "8"
         CboSam_Parity.Text = "NONE"
         ChkLogModem.Checked = False
-        RadioButtonTCPServer.Select()
-        RadioButtonModem.Select()
+        RadioButtonTCPServer.Checked = True
+        RadioButtonModem.Checked = True
         TxtSam_PDNSIP.Text = "8.8.8.8"
         TxtSam_SDNSIP.Text = "8.8.4.4"
         TxtSam_DNSTTL.Text = "240"
@@ -330,7 +330,7 @@ Partial Public Class frmFullParameters
         TxtSamLGSMSMsg.Text = ""
         TxtSamPeriodicReset.Text = "1440"
         TxtSamLGSmsDelay.Text = "60"
-        RadioButtonPAP.Select()
+        RadioButtonPAP.Checked = True
 
     End Sub
 
@@ -357,6 +357,9 @@ Partial Public Class frmFullParameters
 
     Private Sub OnLineReceived(ByVal data As String)
         Try
+            ' The buffers are filled on the UI thread, as the serial one is, so a fast reply is not
+            ' lost to the flush that follows each send.
+            If TxtTerm.InvokeRequired Then TxtTerm.Invoke(New LineReceivedEventHandler(AddressOf OnLineReceived), New Object() {data}) : Exit Sub
             ' Both buffers get the same text; they are only emptied in the load handler.
             PSDInbuff = PSDInbuff + data
             PSDClonebuff = PSDClonebuff + data

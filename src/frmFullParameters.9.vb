@@ -57,9 +57,9 @@ Partial Public Class frmFullParameters
                     ' buttons as they were.
                     Select Case Mid(dummy, 10).TrimEnd(vbCr, vbLf) 'separator
                         Case "0"
-                            RadioButtonTCPServer.Select()
+                            RadioButtonTCPServer.Checked = True
                         Case "1"
-                            RadioButtonTCPClient.Select()
+                            RadioButtonTCPClient.Checked = True
                     End Select
                 End If
                 If StrComp(Mid(dummy, 1, 10), "LUDPPORT: ", vbTextCompare) = 0 Then
@@ -101,11 +101,11 @@ Partial Public Class frmFullParameters
                     ' Values other than "0", "1" or "2" leave the mode radio buttons unchanged.
                     Select Case lrc
                         Case "0"
-                            RadioButtonModem.Select()
+                            RadioButtonModem.Checked = True
                         Case "1"
-                            RadioButtonGPRS.Select()
+                            RadioButtonGPRS.Checked = True
                         Case "2"
-                            RadioButtonGSM.Select()
+                            RadioButtonGSM.Checked = True
                     End Select
                     ' SAMMODE is one of the closing lines, so setting the counter to 0 ends the
                     ' loop after this line. Any lines still in parameters are left for the caller.

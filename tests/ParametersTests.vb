@@ -63,7 +63,7 @@ Public Class ParametersTests
         For Each c As Object In checks
             c.Checked = True
         Next
-        Dim shown = Function() String.Join("|", texts.Select(Function(c) c.Name & "=" & c.Text).Concat(checks.Select(Function(c As Object) c.Name & "=" & c.Checked)))
+        Dim shown = Function() String.Join("|", texts.Select(Function(c) c.Name & "=" & c.Text).Concat(checks.Select(Function(c As Object) CStr(c.Name & "=" & c.Checked))))
         Dim written = shown()
         Dim asked = If(p.RadioButtonCOM.Checked, {}, If(sms, {"Confirm write parameters?"}, {"Confirm write parameters?", "Confirm change of login settings"}))
         Messages.Clear()
@@ -75,6 +75,7 @@ Public Class ParametersTests
         Assert.Equal("sam_apn", GetSetting("APN"))
         Click(p.CmdClear)
         Assert.Equal("", p.TxtSam_APN.Text)
+        Assert.True(p.RadioButtonModem.Checked)
         Click(p.CmdRead)
         Assert.Equal(written, shown())
         Assert.Equal(asked, Messages)
@@ -150,10 +151,16 @@ Public Class ParametersTests
 
     <Fact>
     Public Sub ClearEmptiesAndDefaultFillsTheFields()
+        Dim others = Sub(p As frmFullParameters)
+                         p.RadioButtonTCPClient.Checked = True : p.RadioButtonGSM.Checked = True : p.RadioButtonCHAP.Checked = True
+                     End Sub
         RunUi(Sub() OnParameters(Sub(p)
+                                     others(p)
                                      Click(p.CmdClear)
                                      Assert.All(Fields(p).OfType(Of TextBox), Sub(c) Assert.Equal("", c.Text))
                                      Assert.All(AllControls(p).OfType(Of CheckBox).Where(Function(c) c IsNot p.ChkATMode), Sub(c) Assert.False(c.Checked))
+                                     Assert.True(p.RadioButtonTCPServer.Checked AndAlso p.RadioButtonModem.Checked AndAlso p.RadioButtonPAP.Checked)
+                                     others(p)
                                      Click(p.CmdDefault)
                                      Assert.Equal("telstra.extranet", p.TxtSam_APN.Text)
                                      Assert.Equal("8.8.8.8", p.TxtSam_PDNSIP.Text)
