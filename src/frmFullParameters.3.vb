@@ -251,6 +251,11 @@ Partial Public Class frmFullParameters
         Try
             If TCPClientSocket.Connected Then
                 CmdDisconnectTCP_Click(Me, Nothing)
+                ' Close only once TCPDisConnectCallBack has updated the controls (up to 3 seconds).
+                timer100ms = 30
+                Do Until StatusStripTCP.Text <> " Disconnecting... " Or timer100ms = 0
+                    Application.DoEvents()
+                Loop
             End If
         Catch ex As Exception
 

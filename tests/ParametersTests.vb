@@ -210,6 +210,20 @@ Public Class ParametersTests
         End Using
     End Sub
 
+    ' Exit over TCP closes the form only once the disconnect it starts has updated the controls.
+    <Fact>
+    Public Sub ExitOverTcpWaitsForTheDisconnect()
+        Using stub As New Stub()
+            RunUi(Sub() OnParameters(Sub(p)
+                                         ByIp(p, stub, True)
+                                         Dim shown As String = Nothing
+                                         AddHandler p.FormClosing, Sub() shown = p.StatusStripTCP.Text
+                                         Click(p.CmdExit)
+                                         Assert.Equal(" Not Connect ", shown)
+                                     End Sub))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub TerminalMirrorsTheMainOneAndSendsKeys()
         Using stub As New Stub()
