@@ -19,9 +19,11 @@ Public Class frmCSQ
     ''' it for both.
     ''' </summary>
     Dim timer100ms As UInt64
+    Dim Polling As Boolean              ' get_CSQ_signal runs for Timer2
     Dim PSDInbuff As String             ' read all data related to commands
     Dim PSDClonebuff As String
     Dim UDPSocket As Socket
+    Dim UDPReceive As IAsyncResult      ' the receive pending on UDPSocket; UDPStreamReceiver posts the next one
     Dim TCPClientSocket As Socket
     Dim RemoteUDPEndPoint As IPEndPoint
     Dim LocalUDPEndPoint As IPEndPoint
@@ -76,7 +78,7 @@ no_username_password:
             Dim ok As Boolean = False
             ' DoEvents is what lets Timer1 tick and new reply text arrive; without it this loop
             ' never ends. Timer2 ticks are also dispatched here, and at 2 s they come sooner than
-            ' this 5 s wait, so this routine can start again inside itself.
+            ' this 5 s wait; Timer2_Tick skips them while a poll runs.
             While Not (ok Or timer100ms = 0)
                 Application.DoEvents()
                 If InStr(UARTInbuff, ControlChars.Lf) Then
@@ -111,7 +113,7 @@ no_username_password:
             Dim writebuff() As Byte = Encoding.ASCII.GetBytes(s + vbCr)
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before the send so a fast reply is not missed.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
             PSDInbuff = ""
             UDPSocket.SendTo(writebuff, 0, writebuff.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
@@ -221,14 +223,16 @@ no_username_password:
             ' socket is closed, ends the loop silently.
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
         Catch ex As Exception
+            UDPReceive = Nothing
         End Try
     End Sub
 
     Private Sub OnLineReceived(ByVal data As String)        '************  event received
         Try
             Console.WriteLine("Event received: {0} ", data)
-            ' This runs on the socket callback thread, not the UI thread, while the wait loops
-            ' read PSDInbuff on the UI thread. Only the terminal echo is marshalled with Invoke.
+            ' This is raised on the socket callback thread; the buffers are filled on the UI
+            ' thread, where the wait loops cut them.
+            If Me.InvokeRequired Then Me.Invoke(New show_rx_data_Delegate(AddressOf OnLineReceived), data) : Exit Sub
             PSDInbuff = PSDInbuff + data
             PSDClonebuff = PSDClonebuff + data
             If Me.InvokeRequired Then
@@ -608,8 +612,15 @@ no_username_password:
     End Sub
 
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-            ' One poll per tick over whichever access method is selected.
-            get_CSQ_signal()
+            ' One poll per tick over whichever access method is selected; a tick that comes while
+            ' the last poll still waits for its answer is skipped.
+            If Polling Then Exit Sub
+            Polling = True
+            Try
+                get_CSQ_signal()
+            Finally
+                Polling = False
+            End Try
     End Sub
 
     Private Sub CmdConnectTCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdConnectTCP.Click
@@ -656,6 +667,7 @@ no_username_password:
             End If
 
         Catch ex As Exception
+            TCPClientSocket.Close()     ' the failed socket is not used again; Connect makes a new one
             MsgBox(ex.ToString)
             If CmdConnectTCP.InvokeRequired Then
                 Dim d As New update_user_controls_Delegate(AddressOf update_user_controls)
@@ -961,12 +973,12 @@ ignore:
     End Function
     ''' <summary>
     ''' Same contract as asktcp_string1, but over UDP to the address in TxtSam_IP. A receive is
-    ''' posted before each send.
+    ''' posted before the send when none is pending.
     ''' </summary>
     Function askudp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim writebuff() As Byte = Encoding.ASCII.GetBytes(atcommand + vbCrLf)
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+        If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
         PSDInbuff = ""
         UDPSocket.SendTo(writebuff, 0, writebuff.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
@@ -991,9 +1003,9 @@ ignore:
     End Function
 
     ''' <summary>
-    ''' This runs every time the form loses focus, not only when it closes.
+    ''' This runs when the form closes, not when it only loses focus.
     ''' </summary>
-    Private Sub frmCSQ_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+    Private Sub frmCSQ_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
         ' log off modem
         If RadioButtonCOM.Checked Then
             frmSam.SamSerialPort.Write("AT$LOGOFF" + vbCrLf)

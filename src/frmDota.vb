@@ -21,6 +21,7 @@ Public Class frmDota
     Private readBuffer(READ_BUFFER_SIZE) As Byte
 
     Private UDPSocket As System.Net.Sockets.Socket
+    Private UDPReceive As IAsyncResult  ' the receive pending on UDPSocket; UDPStreamReceiver posts the next one
     Public TCPClientSocket As System.Net.Sockets.Socket
 
     Private RemoteUDPEndPoint As System.Net.IPEndPoint
@@ -105,7 +106,7 @@ Public Class frmDota
                 Exit Sub
             End If
             RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), module1.SamRUDPCmdPort)
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
         End If
         If txtfilename1.Text = "" Then
             CmdBrowse1_Click(CmdBrowse1, New System.EventArgs())
@@ -337,17 +338,18 @@ Public Class frmDota
 
         addr16 = Asc(Mid(sizename, 1, 1)) + Asc(Mid(sizename, 2, 1)) * 256 + Asc(Mid(sizename, 3, 1)) * &H10000 + Asc(Mid(sizename, 4, 1)) * &H1000000
 
-        If addr16 > &H20000000 And addr16 < &H20000000 + SAM3SD8_RAM_SIZE Then
+        If addr16 > &H20000000 And addr16 <= &H20000000 + SAM3SD8_RAM_SIZE Then
             ' valid address range 
             addr16 = Asc(Mid(sizename, 5, 1)) + Asc(Mid(sizename, 6, 1)) * 256 + Asc(Mid(sizename, 7, 1)) * &H10000 + Asc(Mid(sizename, 8, 1)) * &H1000000 ' jump address
             ' valid jump address
-            If addr16 > addr And addr16 < SAM3SD8_FLASH_ADDR + addr + size Then
+            If addr16 > SAM3SD8_FLASH_ADDR + addr And addr16 < SAM3SD8_FLASH_ADDR + addr + size Then
                 Return True
             Else
                 MsgBox("Invalid BIN file", MsgBoxStyle.Exclamation, "SAM Update Manager")
                 Return False
             End If
         Else
+            MsgBox("Invalid BIN file", MsgBoxStyle.Exclamation, "SAM Update Manager")
             Return False
         End If
     End Function
@@ -778,9 +780,10 @@ Public Class frmDota
 
                 System.Windows.Forms.Application.DoEvents()
 
-                If InStr(PSDInbuff, "$ACK: ") <> 0 Then
+                ' The block number follows "$ACK: " and ends at its CR.
+                If InStr(PSDInbuff, "$ACK: ") <> 0 And InStr(InStr(PSDInbuff, "$ACK: ") + 1, PSDInbuff, vbCr) <> 0 Then
 
-                    If CInt(Mid(PSDInbuff, InStr(PSDInbuff, "$ACK: ") + 1)) = blockno Then
+                    If Val(Mid(PSDInbuff, InStr(PSDInbuff, "$ACK: ") + 6)) = blockno Then
                         Send_Xmodem_Block = True
                     Else
                         Timer2.Tag = 0
@@ -798,9 +801,10 @@ Public Class frmDota
                     Timer2.Tag = 0
                 End If
 
-                If InStr(UARTInbuff, "$ACK: ") <> 0 Then
+                ' The block number follows "$ACK: " and ends at its CR.
+                If InStr(UARTInbuff, "$ACK: ") <> 0 And InStr(InStr(UARTInbuff, "$ACK: ") + 1, UARTInbuff, vbCr) <> 0 Then
 
-                    If CInt(Mid(UARTInbuff, InStr(UARTInbuff, "$ACK: ") + 1)) = blockno Then
+                    If Val(Mid(UARTInbuff, InStr(UARTInbuff, "$ACK: ") + 6)) = blockno Then
                         Send_Xmodem_Block = True
                     Else
                         Timer2.Tag = 0
@@ -849,12 +853,15 @@ Public Class frmDota
 
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
         Catch ex As Exception
+            UDPReceive = Nothing
         End Try
     End Sub
 
     Private Sub OnLineReceived(ByVal data As String)
         Try
             Dim oldlen As Integer, cloneoldlen As Integer, dif As Integer
+            ' The buffers are filled on the UI thread, where the waits cut and clear them.
+            If TxtTerm.InvokeRequired Then TxtTerm.Invoke(New LineReceivedEventHandler(AddressOf OnLineReceived), New Object() {data}) : Exit Sub
             PSDInbuff = PSDInbuff & data
             PSDClonebuff = PSDClonebuff & data
             If TxtTerm.InvokeRequired Then
@@ -881,13 +888,13 @@ Public Class frmDota
         TCPClientSocket = New System.Net.Sockets.Socket(Net.Sockets.AddressFamily.InterNetwork, Net.Sockets.SocketType.Stream, Net.Sockets.ProtocolType.Tcp)
         RemoteTCPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtServerIP.Text), SamRTCPCmdPort)
         StatusStripTCP.Text = " Connecting to " + TxtServerIP.Text + ":" + SamRTCPCmdPort.ToString
-        TxtSam_IP.Enabled = False
+        TxtServerIP.Enabled = False
         CmdConnectTCP.Enabled = False
         Try
             TCPClientSocket.BeginConnect(RemoteTCPEndPoint, AddressOf TCPConnectCallBack, Nothing)
 
         Catch ex As Exception
-            MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "Failed to connect " + TxtSam_IP.Text + " : " + SamRTCPCmdPort.ToString)
+            MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "Failed to connect " + TxtServerIP.Text + " : " + SamRTCPCmdPort.ToString)
 
             TCPClientSocket.Close()
             TxtServerIP.Enabled = True
@@ -911,6 +918,7 @@ Public Class frmDota
                 update_user_controls()
             End If
         Catch ex As Exception
+            TCPClientSocket.Close()     ' the failed socket is not used again; Connect makes a new one
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
             If CmdConnectTCP.InvokeRequired Then
                 CmdConnectTCP.Invoke(New update_user_controls_Delegate(AddressOf update_user_controls))
@@ -972,7 +980,7 @@ Public Class frmDota
             CmdDisconnecTCP.Enabled = False
             CmdDisconnecTCP.Visible = False
             CmdUpdate.Enabled = False
-            TxtSam_IP.Enabled = True
+            TxtServerIP.Enabled = True
             CmdLogIn.Enabled = False
         End Try
 
@@ -1532,7 +1540,7 @@ Public Class frmDota
         Dim found As Boolean
         Dim buffer() As Byte = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCrLf)
         RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), module1.SamRUDPCmdPort)
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 
         PSDInbuff = ""
         UDPSocket.SendTo(buffer, 0, buffer.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)

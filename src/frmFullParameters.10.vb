@@ -169,8 +169,8 @@ Partial Public Class frmFullParameters
     End Sub
     ''' <summary>
     ''' IP is ByRef, so the trim below also trims the caller's variable. Valid input, short input
-    ''' and a trailing dot show a message box. Overflow, non-numeric input and a wrong dot count
-    ''' return False without one.
+    ''' and a trailing dot show a message box. Overflow, non-numeric input, an empty octet and a
+    ''' wrong dot count return False without one.
     ''' </summary>
     Function Valid_IP(ByRef IP As String) As Boolean
 
@@ -199,9 +199,9 @@ Partial Public Class frmFullParameters
         'step 0 Trim the IP
         IP = Trim(IP)
 
-        'step 1 IP length cannot be 7 or less (166.168.1.2)
-        If Len(IP) < 8 Then
-            ' Anything under 8 characters is rejected before any parsing, including 1.2.3.4.
+        'step 1 IP length cannot be less than 7 (1.2.3.4)
+        If Len(IP) < 7 Then
+            ' Anything under 7 characters is rejected before any parsing.
             Valid_IP = False
             MsgBox(IP & " is Invalid", MsgBoxStyle.OkOnly, "IP Validator")
             Exit Function
@@ -212,6 +212,11 @@ Partial Public Class frmFullParameters
             'step 3 Is the pos a ., then reset IPBuf
             If Mid(IP, Pos, 1) = "." Then
                 Dotpos += 1
+                ' A leading dot or two dots in a row leave an empty octet.
+                If IPBuf = "" Then
+                    Valid_IP = False
+                    Exit Function
+                End If
                 IPBuf = ""
                 ' A dot as the last character is rejected, so "1.2.3.4." fails.
                 If Pos = Len(IP) Then
@@ -664,7 +669,7 @@ Partial Public Class frmFullParameters
 
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before the send so a reply to the logoff has a pending read.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
             UDPSocket.SendTo(SendBytes, 0, SendBytes.Length, SocketFlags.None, RemoteUDPEndPoint)
         End If
 
@@ -786,7 +791,7 @@ Partial Public Class frmFullParameters
         ' dropped so it is not parsed as a reply to this dial.
         UARTInbuff = ""
         flag = False
-        Do Until flag = True Or timer100ms = 0
+        Do Until flag = True Or timer100ms = 0 Or cancelform = True
 
             ' The form timer only ticks while messages are pumped. Without DoEvents, timer100ms
             ' never reaches zero and the loop never ends.

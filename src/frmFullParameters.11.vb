@@ -42,7 +42,7 @@ Partial Public Class frmFullParameters
 
             utf8Bytes = System.Text.Encoding.ASCII.GetBytes(sending_str & vbNewLine)
             RemoteUDPEndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
             UDPSocket.SendTo(utf8Bytes, 0, utf8Bytes.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 50
         End If
@@ -365,10 +365,10 @@ Partial Public Class frmFullParameters
             tcu = tctu Mod 256
             tcuc = (tctu \ 256) Mod 256
 
-            ser0 = Asc(Mid(avab, 1, 1)) * 16777216 + Asc(Mid(avab, 2, 1)) * 65536 + Asc(Mid(avab, 3, 1)) * 256 + Asc(Mid(avab, 4, 1))
-            enc0 = Asc(Mid(avab, 5, 1)) * 16777216 + Asc(Mid(avab, 6, 1)) * 65536 + Asc(Mid(avab, 7, 1)) * 256 + Asc(Mid(avab, 8, 1))
-            ser1 = Asc(Mid(avab, 9, 1)) * 16777216 + Asc(Mid(avab, 10, 1)) * 65536 + Asc(Mid(avab, 11, 1)) * 256 + Asc(Mid(avab, 12, 1))
-            enc1 = Asc(Mid(avab, 13, 1)) * 16777216 + Asc(Mid(avab, 14, 1)) * 65536 + Asc(Mid(avab, 15, 1)) * 256 + Asc(Mid(avab, 16, 1))
+            ser0 = Asc(Mid(avab, 1, 1)) * 16777216L + Asc(Mid(avab, 2, 1)) * 65536 + Asc(Mid(avab, 3, 1)) * 256 + Asc(Mid(avab, 4, 1))
+            enc0 = Asc(Mid(avab, 5, 1)) * 16777216L + Asc(Mid(avab, 6, 1)) * 65536 + Asc(Mid(avab, 7, 1)) * 256 + Asc(Mid(avab, 8, 1))
+            ser1 = Asc(Mid(avab, 9, 1)) * 16777216L + Asc(Mid(avab, 10, 1)) * 65536 + Asc(Mid(avab, 11, 1)) * 256 + Asc(Mid(avab, 12, 1))
+            enc1 = Asc(Mid(avab, 13, 1)) * 16777216L + Asc(Mid(avab, 14, 1)) * 65536 + Asc(Mid(avab, 15, 1)) * 256 + Asc(Mid(avab, 16, 1))
 
             K_encipher(ser0, enc0, TxtLoginPassword.Text)
             K_encipher(ser1, enc1, TxtLoginPassword.Text)

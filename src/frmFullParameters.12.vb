@@ -153,7 +153,7 @@ Partial Public Class frmFullParameters
 
             ' The receive is posted before SendTo so that a quick reply from the device is not
             ' missed.
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
 
             UDPSocket.SendTo(byteDatagram, 0, byteDatagram.Length, SocketFlags.None, RemoteUDPEndPoint)
 

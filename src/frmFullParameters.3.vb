@@ -351,11 +351,12 @@ Partial Public Class frmFullParameters
             ' datagram still raises the event, with an empty string.
             data = System.Text.Encoding.ASCII.GetString(readBuffer, 0, bytesRead)
             RaiseEvent LineReceived(data)
-            ' The next receive is armed only after the handler returns, so only one receive is
-            ' pending at a time and the shared buffer is not overwritten while it is being
-            ' decoded.
+            ' The next receive is armed only after the handler returns, and a send posts one only
+            ' when none is pending (UDPReceive), so only one receive is pending at a time and
+            ' the shared buffer is not overwritten while it is being decoded.
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
         Catch ex As Exception
+            UDPReceive = Nothing
 
         End Try
     End Sub

@@ -28,6 +28,7 @@ Partial Public Class frmFullParameters
         Catch ex0 As Exception
             'Some error occured !
             Ex = ex0
+            TCPClientSocket.Close()     ' the failed socket is not used again; Connect makes a new one
             MsgBox(Ex.ToString)
             ' After a failed connect, Connected is False, so this puts the buttons back to the
             ' disconnected layout.

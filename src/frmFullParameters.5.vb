@@ -186,7 +186,7 @@ Partial Public Class frmFullParameters
 
             Dim arrTxbytes() As Byte = System.Text.Encoding.ASCII.GetBytes(atstr & Chr(13) & Chr(10))
             RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+            If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
             UDPSocket.SendTo(arrTxbytes, 0, arrTxbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 100
             PSDInbuff = ""

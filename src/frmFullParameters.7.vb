@@ -65,7 +65,7 @@ Partial Class frmFullParameters
 			RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
 			' The receive is posted before SendTo so a fast reply is not lost before the socket is
 			' listening.
-			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 			UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50 '5 second timer
@@ -185,7 +185,7 @@ Partial Class frmFullParameters
 			Dim SendBuf() As Byte = System.Text.Encoding.ASCII.GetBytes(CmdTemp & vbCrLf)
 			
 			RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 			UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50 '5 second timer
@@ -265,7 +265,7 @@ Partial Class frmFullParameters
 			Dim SendBuf() As Byte = System.Text.Encoding.ASCII.GetBytes(CmdTemp & vbCrLf)
 			
 			RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 			UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50 '5 second timer
@@ -364,7 +364,7 @@ Partial Class frmFullParameters
 			Dim SendBuf() As Byte = System.Text.Encoding.ASCII.GetBytes(CmdTemp & vbCrLf)
 			
 			RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 			UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50 '5 second timer
@@ -476,7 +476,7 @@ Partial Class frmFullParameters
 			Dim SendBuf() As Byte = System.Text.Encoding.ASCII.GetBytes(CmdTemp & vbCrLf)
 			
 			RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 			UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50 '5 second timer
@@ -555,7 +555,7 @@ Partial Class frmFullParameters
 			Dim SendBuf() As Byte = System.Text.Encoding.ASCII.GetBytes(CmdTemp & vbCrLf)
 			
 			RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-			UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+			If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
 			UDPSocket.SendTo(SendBuf, 0, SendBuf.Length, System.Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 			
 			timer100ms = 50 '5 second timer

@@ -62,7 +62,7 @@ Partial Public Class frmFullParameters
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
         ' The receive is posted before the command goes out, so an early reply is not missed. One
         ' datagram of up to READ_BUFFER_SIZE bytes fills readBuffer.
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
         UDPSocket.SendTo(cmdtosend, 0, cmdtosend.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
         PSDInbuff = ""
@@ -86,7 +86,7 @@ Partial Public Class frmFullParameters
     Function askudp_string2(atcommand As String, minimumlen As Integer) As String
         Dim cmdtosend As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(atcommand & vbCrLf)
         RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
+        If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
         UDPSocket.SendTo(cmdtosend, 0, cmdtosend.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
         PSDInbuff = ""

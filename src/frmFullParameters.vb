@@ -88,6 +88,7 @@ Partial Public Class frmFullParameters
     ''' first.
     ''' </summary>
     Private UDPSocket As Socket
+    Private UDPReceive As IAsyncResult  ' the receive pending on UDPSocket; UDPStreamReceiver posts the next one
     ''' <summary>
     ''' TCPClientSocket is Public, so code outside this form can close it or replace it.
     ''' </summary>

@@ -14,6 +14,7 @@ Public Class frmRemoteAT
     Dim PSDInbuff As String
     Dim PSDClonebuff As String
     Dim UDPSocket As Socket
+    Dim UDPReceive As IAsyncResult      ' the receive pending on UDPSocket; UDPStreamReceiver posts the next one
     Dim TCPClientSocket As Socket
     Dim RemoteUDPEndPoint As IPEndPoint
     Dim LocalUDPEndPoint As IPEndPoint
@@ -83,7 +84,7 @@ Public Class frmRemoteAT
             End If
             BUFF = System.Text.Encoding.ASCII.GetBytes(txtstring & Chr(13))
             RemoteUDPEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort) ' Port number for SAM client
-            UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+            If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
             UDPSocket.SendTo(BUFF, 0, BUFF.Length, SocketFlags.None, RemoteUDPEndPoint)
 
             timer100ms = 50
@@ -206,6 +207,7 @@ Public Class frmRemoteAT
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
 
         Catch e As Exception
+            UDPReceive = Nothing
 
         End Try
     End Sub
@@ -217,6 +219,8 @@ Public Class frmRemoteAT
 
         Try
             Console.WriteLine("Event received: {0} ", data)
+            ' The buffers are filled on the UI thread, where the waits cut and clear them.
+            If txtOutput.InvokeRequired Then txtOutput.Invoke(New show_rx_data_Delegate(AddressOf OnLineReceived), New Object() {data}) : Exit Sub
             PSDInbuff = PSDInbuff & data
             PSDClonebuff = PSDClonebuff & data
 
@@ -605,6 +609,7 @@ Public Class frmRemoteAT
             End If
 
         Catch ex As Exception
+            TCPClientSocket.Close()     ' the failed socket is not used again; Connect makes a new one
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
             If (CmdConnectTCP.InvokeRequired) Then
                 CmdConnectTCP.Invoke(New update_user_controls_Delegate(AddressOf update_user_controls))
@@ -890,7 +895,7 @@ DISCONNECTERR:
         BUFF = System.Text.Encoding.ASCII.GetBytes(atcommand & Chr(13) & vbLf)
 
         RemoteUDPEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort) ' Port number for SAM client
-        UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
+        If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
         PSDInbuff = ""
         UDPSocket.SendTo(BUFF, 0, BUFF.Length, SocketFlags.None, RemoteUDPEndPoint)
 

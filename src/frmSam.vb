@@ -6,7 +6,9 @@ Public Class frmSam
         On Error Resume Next
         Me.CenterToScreen()
         ' Errors are ignored, so a bad registry value or a failed Open leaves the default and the
-        ' form still loads.
+        ' form still loads. The key is made first, so that on the first start each lookup gives its
+        ' default and not Nothing.
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SAM3TTerminal").Close()
         SamSerialPort.PortName = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LocalPortName", "COM1")
         SamSerialPort.BaudRate = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LocalSpeed", 9600)
         SamSerialPort.DataBits = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LocalDataBits", 8)
@@ -36,6 +38,9 @@ Public Class frmSam
     End Sub
 
     Sub updateTextBox()
+        ' This collects every reply for send_atcommand, which clears it before waiting. It runs on
+        ' the UI thread, as the waits that cut the buffer do, so no text is lost between them.
+        UARTInbuff = UARTInbuff + newdata
         ShowData(TxtTerm, newdata)
     End Sub
     Dim newdata As String
@@ -45,8 +50,6 @@ Public Class frmSam
     ''' </summary>
     Private Sub SamSerialPort_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SamSerialPort.DataReceived
         newdata = SamSerialPort.ReadExisting
-        ' This collects every reply for send_atcommand, which clears it before waiting.
-        UARTInbuff = UARTInbuff + newdata
         TxtTerm.Invoke(New myDelegate(AddressOf updateTextBox))
     End Sub
 

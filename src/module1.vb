@@ -26,10 +26,10 @@ Module module1
     End Function
     ' Waits for the given interval in seconds while processing events
     Public Sub delay1(ByRef interval As Short)
-        Dim GetOut As ULong
-        GetOut = DateAndTime.Timer + interval
+        Dim GetOut As Date
+        GetOut = DateTime.UtcNow.AddSeconds(interval)
 
-        Do While GetOut > DateAndTime.Timer
+        Do While GetOut > DateTime.UtcNow
             System.Windows.Forms.Application.DoEvents()
         Loop
     End Sub
@@ -117,6 +117,8 @@ Module module1
                 .DrawLine(pLine, startX + (i * gap), 580, startX + (i * gap), height - i * gap)
             End With
         Next
+        pLine.Dispose()
+        g.Dispose()
         DrawLine = True
     End Function
     Public Sub K_encipher(ByRef y As UInteger, ByRef z As UInteger, ByRef password As String)
@@ -181,7 +183,6 @@ Module module1
     End Sub
 
     Public Function encrypt_datalen16(ByRef data As String, ByRef enkey As String) As String
-        On Error Resume Next
         Dim endata As String = ""
         Dim lsb, msb As String, hcmsb, hclsb As Byte, tmpn As Byte, junki As Integer, junkc As Byte
         Dim crc16res As Integer
@@ -201,10 +202,10 @@ Module module1
         crc16res = CRC16B(endata)
         hclsb = crc16res Mod 256
         hcmsb = (crc16res \ 256) Mod 256
-        datapart1 = (Asc(Mid(endata, 1, 1)) * &H1000000 + Asc(Mid(endata, 2, 1)) * &H10000 + Asc(Mid(endata, 3, 1)) * &H100 + Asc(Mid(endata, 4, 1)))
-        datapart2 = (Asc(Mid(endata, 5, 1)) * &H1000000 + Asc(Mid(endata, 6, 1)) * &H10000 + Asc(Mid(endata, 7, 1)) * &H100 + Asc(Mid(endata, 8, 1)))
-        datapart3 = (Asc(Mid(endata, 9, 1)) * &H1000000 + Asc(Mid(endata, 10, 1)) * &H10000 + Asc(Mid(endata, 11, 1)) * &H100 + Asc(Mid(endata, 12, 1)))
-        datapart4 = (Asc(Mid(endata, 13, 1)) * &H1000000 + Asc(Mid(endata, 14, 1)) * &H10000 + Asc(Mid(endata, 15, 1)) * &H100 + Asc(Mid(endata, 16, 1)))
+        datapart1 = (Asc(Mid(endata, 1, 1)) * &H1000000L + Asc(Mid(endata, 2, 1)) * &H10000 + Asc(Mid(endata, 3, 1)) * &H100 + Asc(Mid(endata, 4, 1)))
+        datapart2 = (Asc(Mid(endata, 5, 1)) * &H1000000L + Asc(Mid(endata, 6, 1)) * &H10000 + Asc(Mid(endata, 7, 1)) * &H100 + Asc(Mid(endata, 8, 1)))
+        datapart3 = (Asc(Mid(endata, 9, 1)) * &H1000000L + Asc(Mid(endata, 10, 1)) * &H10000 + Asc(Mid(endata, 11, 1)) * &H100 + Asc(Mid(endata, 12, 1)))
+        datapart4 = (Asc(Mid(endata, 13, 1)) * &H1000000L + Asc(Mid(endata, 14, 1)) * &H10000 + Asc(Mid(endata, 15, 1)) * &H100 + Asc(Mid(endata, 16, 1)))
         K_encipher([datapart1], [datapart2], enkey)
         K_encipher([datapart3], [datapart4], enkey)
 

@@ -51,8 +51,7 @@ Public Class CsqTests
                       Dim csq = OpenCsq()
                       LogInAndPoll(csq, 9)
                       csq.CmdStopCSQ.PerformClick()
-                      ' As the platform does when the user goes to another window.
-                      GetType(Form).GetMethod("OnDeactivate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(csq, {EventArgs.Empty})
+                      csq.Close()
                       TypeKeys(Forms.frmSam.TxtTerm, "AT+CSQ" & vbCr)
                       Assert.True(WaitFor(Function() Forms.frmSam.TxtTerm.Text.Contains("Required Login"), 5), Forms.frmSam.TxtTerm.Text)
                   End Sub)

@@ -61,14 +61,15 @@ Public Class DetectModemTests
 
     <Fact>
     Public Sub LoginRefusesAWrongPasswordThenSavesTheRightOneEncryptedAndOffersItAgain()
-        Using stub As New Stub("--login", "user,secret")
+        ' The password's first character is above 127.
+        Using stub As New Stub("--login", "user,ésecret")
             RunUi(Sub()
                       Dim f = OpenDetectModem("user", "wrong")
                       f.Cmddetect.PerformClick()
                       Assert.Equal("Invalid login", f.ToolStripStatusLabel2.Text)
                       Assert.Equal("", f.TxtModule.Text)
                       Assert.Null(GetSetting("LoginPassword"))
-                      f.TxtLoginPassword.Text = "secret"
+                      f.TxtLoginPassword.Text = "ésecret"
                       f.Cmddetect.PerformClick()
                       AssertModemShown(f, 9600)
                       Assert.Equal("user", GetSetting("LoginUsername"))
@@ -77,7 +78,7 @@ Public Class DetectModemTests
                       Assert.True(f.IsDisposed)
                       f = OpenDetectModem()
                       Assert.Equal("user", f.TxtLoginUsername.Text)
-                      Assert.Equal("secret", f.TxtLoginPassword.Text.TrimEnd(Chr(0)))
+                      Assert.Equal("ésecret", f.TxtLoginPassword.Text.TrimEnd(Chr(0)))
                       ' The saved credentials log in again once the modem has logged this session off.
                       Forms.frmSam.TxtTerm.Text = ""
                       TypeKeys(Forms.frmSam.TxtTerm, "AT$LOGOFF" & vbCr)

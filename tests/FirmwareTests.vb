@@ -11,12 +11,12 @@ Public Class FirmwareTests
     ''' A firmware file made here: a vector table (stack pointer in RAM, reset vector inside the
     ''' image), then all 256 byte values over and over; 3000 bytes is no whole number of blocks.
     ''' </summary>
-    Private Function MakeBin(name As String, Optional size As Integer = 3000, Optional reset As UInteger = &H400101UI) As String
+    Private Function MakeBin(name As String, Optional size As Integer = 3000, Optional reset As UInteger = &H400101UI, Optional stack As UInteger = &H20008000UI) As String
         Dim b(size - 1) As Byte
         For i = 8 To size - 1
             b(i) = CByte(i Mod 256)
         Next
-        BitConverter.GetBytes(&H20008000UI).CopyTo(b, 0)
+        BitConverter.GetBytes(stack).CopyTo(b, 0)
         BitConverter.GetBytes(reset).CopyTo(b, 4)
         Dim file = Path.Combine(Path.GetTempPath(), "sam3t-" & Guid.NewGuid().ToString("N").Substring(0, 8) & "-" & name)
         IO.File.WriteAllBytes(file, b)
@@ -99,7 +99,8 @@ Public Class FirmwareTests
 
     <Fact>
     Public Sub UpdateOverTcpAfterConnectThenDisconnects()
-        Dim firmware = MakeBin("fw.bin")
+        ' The stack pointer at the top of RAM, where images usually start it.
+        Dim firmware = MakeBin("fw.bin", stack:=&H20010000UI)
         Using stub As New Stub("--login", User & "," & Password)
             RunUi(Sub() InDota(Sub(d)
                                    d.txtfilename1.Text = firmware
@@ -144,12 +145,13 @@ Public Class FirmwareTests
         Using stub As New Stub("--login", User & "," & Password)
             RunUi(Sub() InDota(Sub(d)
                                    d.RadioButtonCOM.PerformClick()
-                                   For Each bad In {MakeBin("fw.txt"), MakeBin("big.bin", 262145), MakeBin("vector.bin", reset:=&H500000UI)}
+                                   For Each bad In {MakeBin("fw.txt"), MakeBin("big.bin", 262145), MakeBin("vector.bin", reset:=&H500000UI), MakeBin("low.bin", reset:=&H101UI)}
                                        d.txtfilename1.Text = bad
                                        d.CmdUpdate.PerformClick()
                                    Next
                                    Assert.Equal({"Invalid file format(Missing .bin): Expect filename.bin", "Invalid update file...",
-                                                 "File size too large", "Invalid update file...", "Invalid BIN file", "Invalid update file..."}, Messages)
+                                                 "File size too large", "Invalid update file...", "Invalid BIN file", "Invalid update file...",
+                                                 "Invalid BIN file", "Invalid update file..."}, Messages)
                                    Messages.Clear()
                                    d.txtfilename1.Text = MakeBin("fw.bin")
                                    d.CmdUpdate.PerformClick()

@@ -60,6 +60,8 @@ Public Class ParametersTests
             Dim list = TryCast(c, ComboBox)
             c.Text = If(list IsNot Nothing AndAlso list.DropDownStyle = ComboBoxStyle.DropDownList, list.Items(list.Items.Count - 1), c.Name.Substring(3).ToLower())
         Next
+        ' A first character above 127 in the new password.
+        If Not sms Then p.TxtNewLoginPassword.Text = "élogin"
         For Each c As Object In checks
             c.Checked = True
         Next
@@ -220,6 +222,25 @@ Public Class ParametersTests
                                          AddHandler p.FormClosing, Sub() shown = p.StatusStripTCP.Text
                                          Click(p.CmdExit)
                                          Assert.Equal(" Not Connect ", shown)
+                                     End Sub))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitWhileADialWaitsEndsTheDial()
+        ' A unit at another speed never answers the dial; once the form is closed its timer no
+        ' longer counts, so only Exit can end the wait.
+        Using stub As New Stub("--speed", "19200")
+            RunUi(Sub() OnParameters(Sub(p)
+                                         p.RadioButtonCSD.Checked = True
+                                         p.TxtSam_Dialno.Text = stub.Number
+                                         Dim tick As New Timer With {.Interval = 1000, .Enabled = True}
+                                         AddHandler tick.Tick, Sub()
+                                                                   tick.Dispose()
+                                                                   p.CmdExit.PerformClick()
+                                                               End Sub
+                                         Click(p.CmdDialNo)
+                                         Assert.True(p.IsDisposed)
                                      End Sub))
         End Using
     End Sub
