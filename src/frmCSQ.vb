@@ -1005,7 +1005,7 @@ ignore:
     ''' <summary>
     ''' This runs when the form closes, not when it only loses focus.
     ''' </summary>
-    Private Sub frmCSQ_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
+    Private Sub frmCSQ_LogOff(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing
         ' log off modem
         If RadioButtonCOM.Checked Then
             frmSam.SamSerialPort.Write("AT$LOGOFF" + vbCrLf)

@@ -55,7 +55,7 @@ Partial Class frmDota
         Me.CmdSettings = New System.Windows.Forms.Button()
         Me.TxtServerIP = New System.Windows.Forms.TextBox()
         Me.TxtSam_IP = New System.Windows.Forms.TextBox()
-        Me.CmdDisconnecTCP = New System.Windows.Forms.Button()
+        Me.CmdDisconnectTCP = New System.Windows.Forms.Button()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.ToolStripStatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel()
         Me.StatusStripTCP = New System.Windows.Forms.ToolStripStatusLabel()
@@ -463,16 +463,16 @@ Partial Class frmDota
         Me.TxtSam_IP.TabIndex = 97
         Me.TxtSam_IP.Visible = False
         '
-        'CmdDisconnecTCP
+        'CmdDisconnectTCP
         '
-        Me.CmdDisconnecTCP.Enabled = False
-        Me.CmdDisconnecTCP.Location = New System.Drawing.Point(18, 61)
-        Me.CmdDisconnecTCP.Name = "CmdDisconnecTCP"
-        Me.CmdDisconnecTCP.Size = New System.Drawing.Size(78, 19)
-        Me.CmdDisconnecTCP.TabIndex = 98
-        Me.CmdDisconnecTCP.Text = "Disconnect"
-        Me.CmdDisconnecTCP.UseVisualStyleBackColor = True
-        Me.CmdDisconnecTCP.Visible = False
+        Me.CmdDisconnectTCP.Enabled = False
+        Me.CmdDisconnectTCP.Location = New System.Drawing.Point(18, 61)
+        Me.CmdDisconnectTCP.Name = "CmdDisconnectTCP"
+        Me.CmdDisconnectTCP.Size = New System.Drawing.Size(78, 19)
+        Me.CmdDisconnectTCP.TabIndex = 98
+        Me.CmdDisconnectTCP.Text = "Disconnect"
+        Me.CmdDisconnectTCP.UseVisualStyleBackColor = True
+        Me.CmdDisconnectTCP.Visible = False
         '
         'StatusStrip1
         '
@@ -607,7 +607,7 @@ Partial Class frmDota
         Me.Controls.Add(Me.GroupBox10)
         Me.Controls.Add(Me.ProgressBar2)
         Me.Controls.Add(Me.StatusStrip1)
-        Me.Controls.Add(Me.CmdDisconnecTCP)
+        Me.Controls.Add(Me.CmdDisconnectTCP)
         Me.Controls.Add(Me.TxtSam_IP)
         Me.Controls.Add(Me.TxtServerIP)
         Me.Controls.Add(Me.CmdDisconnect)
@@ -685,7 +685,7 @@ Partial Class frmDota
     Friend WithEvents CmdSettings As System.Windows.Forms.Button
     Public WithEvents TxtServerIP As System.Windows.Forms.TextBox
     Public WithEvents TxtSam_IP As System.Windows.Forms.TextBox
-    Friend WithEvents CmdDisconnecTCP As System.Windows.Forms.Button
+    Friend WithEvents CmdDisconnectTCP As System.Windows.Forms.Button
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents StatusStripTCP As System.Windows.Forms.ToolStripStatusLabel

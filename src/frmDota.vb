@@ -614,7 +614,7 @@ Public Class frmDota
                 MsgBox("Error installing update", MsgBoxStyle.Exclamation, "SAM Update Manager")
             Else
                 If RadioButtonTCP.Checked Then
-                    CmdDisconnecTCP_Click(Me, Nothing)
+                    CmdDisconnectTCP_Click(Me, Nothing)
                 End If
                 MsgBox("Update successful", MsgBoxStyle.Exclamation, "SAM Update Manager")
                 If RadioButtonCSD.Checked Then
@@ -933,8 +933,8 @@ Public Class frmDota
         Try
 
             TCPClientSocket.EndDisconnect(ar)
-            If CmdDisconnecTCP.InvokeRequired Then
-                CmdDisconnecTCP.Invoke(New update_user_controls_Delegate(AddressOf update_user_controls))
+            If CmdDisconnectTCP.InvokeRequired Then
+                CmdDisconnectTCP.Invoke(New update_user_controls_Delegate(AddressOf update_user_controls))
             Else
                 update_user_controls()
                 'InvokeRequired required compares the thread ID of the
@@ -945,8 +945,8 @@ Public Class frmDota
             TCPClientSocket.Close()
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
-            If CmdDisconnecTCP.InvokeRequired Then
-                CmdDisconnecTCP.Invoke(New update_user_controls_Delegate(AddressOf update_user_controls))
+            If CmdDisconnectTCP.InvokeRequired Then
+                CmdDisconnectTCP.Invoke(New update_user_controls_Delegate(AddressOf update_user_controls))
             Else
                 update_user_controls()
             End If
@@ -969,7 +969,7 @@ Public Class frmDota
         End Try
     End Sub
 
-    Private Sub CmdDisconnecTCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDisconnecTCP.Click
+    Private Sub CmdDisconnectTCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDisconnectTCP.Click
         Try
             StatusStripTCP.Text = " Disconnecting... "
             TCPClientSocket.BeginDisconnect(False, AddressOf TCPDisConnectCallBack, Nothing)
@@ -977,8 +977,8 @@ Public Class frmDota
         Catch ex As Exception
             CmdConnectTCP.Enabled = True
             CmdConnectTCP.Visible = True
-            CmdDisconnecTCP.Enabled = False
-            CmdDisconnecTCP.Visible = False
+            CmdDisconnectTCP.Enabled = False
+            CmdDisconnectTCP.Visible = False
             CmdUpdate.Enabled = False
             TxtServerIP.Enabled = True
             CmdLogIn.Enabled = False
@@ -992,8 +992,8 @@ Public Class frmDota
             If RadioButtonTCP.Checked Then
                 CmdConnectTCP.Enabled = False
                 CmdConnectTCP.Visible = False
-                CmdDisconnecTCP.Enabled = True
-                CmdDisconnecTCP.Visible = True
+                CmdDisconnectTCP.Enabled = True
+                CmdDisconnectTCP.Visible = True
                 CmdUpdate.Enabled = True
                 CmdLogIn.Enabled = True
 
@@ -1005,8 +1005,8 @@ Public Class frmDota
             If RadioButtonTCP.Checked Then
                 CmdConnectTCP.Enabled = True
                 CmdConnectTCP.Visible = True
-                CmdDisconnecTCP.Enabled = False
-                CmdDisconnecTCP.Visible = False
+                CmdDisconnectTCP.Enabled = False
+                CmdDisconnectTCP.Visible = False
                 CmdUpdate.Enabled = False
                 TxtServerIP.Enabled = True
                 CmdLogIn.Enabled = False
@@ -1044,13 +1044,13 @@ Public Class frmDota
             CmdConnectTCP.Enabled = False
             CmdConnectTCP.Visible = False
 
-            CmdDisconnecTCP.Visible = False
-            CmdDisconnecTCP.Enabled = False
+            CmdDisconnectTCP.Visible = False
+            CmdDisconnectTCP.Enabled = False
             CmdUpdate.Enabled = True
             CmdLogIn.Enabled = True
             Try
                 If TCPClientSocket.Connected Then
-                    CmdDisconnecTCP_Click(Me, Nothing)
+                    CmdDisconnectTCP_Click(Me, Nothing)
                 End If
             Catch ex As Exception
             End Try
@@ -1083,13 +1083,13 @@ Public Class frmDota
             CmdConnectTCP.Enabled = True
             CmdConnectTCP.Visible = True
 
-            CmdDisconnecTCP.Visible = False
-            CmdDisconnecTCP.Enabled = False
+            CmdDisconnectTCP.Visible = False
+            CmdDisconnectTCP.Enabled = False
             CmdUpdate.Enabled = False
             CmdLogIn.Enabled = False
             Try
                 If TCPClientSocket.Connected Then
-                    CmdDisconnecTCP_Click(Me, Nothing)
+                    CmdDisconnectTCP_Click(Me, Nothing)
                 End If
             Catch ex As Exception
 
@@ -1116,13 +1116,13 @@ Public Class frmDota
             CmdConnectTCP.Enabled = False
             CmdConnectTCP.Visible = False
 
-            CmdDisconnecTCP.Visible = False
-            CmdDisconnecTCP.Enabled = False
+            CmdDisconnectTCP.Visible = False
+            CmdDisconnectTCP.Enabled = False
             CmdUpdate.Enabled = False
             CmdLogIn.Enabled = False
             Try
                 If TCPClientSocket.Connected Then
-                    CmdDisconnecTCP_Click(Me, Nothing)
+                    CmdDisconnectTCP_Click(Me, Nothing)
                 End If
             Catch ex As Exception
 
@@ -1155,13 +1155,13 @@ Public Class frmDota
             CmdConnectTCP.Enabled = False
             CmdConnectTCP.Visible = False
 
-            CmdDisconnecTCP.Visible = False
-            CmdDisconnecTCP.Enabled = False
+            CmdDisconnectTCP.Visible = False
+            CmdDisconnectTCP.Enabled = False
             CmdUpdate.Enabled = True
             CmdLogIn.Enabled = True
             Try
                 If TCPClientSocket.Connected Then
-                    CmdDisconnecTCP_Click(Me, Nothing)
+                    CmdDisconnectTCP_Click(Me, Nothing)
                 End If
             Catch ex As Exception
 

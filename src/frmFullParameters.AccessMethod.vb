@@ -636,7 +636,7 @@ Partial Public Class frmFullParameters
     ''' TxtSam_IP does not parse or a socket is Nothing. The LineReceived handler is removed last so
     ''' received lines stop reaching this form.
     ''' </summary>
-    Private Sub frmParameters_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmFullParameters_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' *************************************************************************************
         'Purpose: On Form Close 
@@ -1086,7 +1086,7 @@ Partial Public Class frmFullParameters
         Loop
     End Sub
 
-    Private Sub frmParameters_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmFullParameters_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         ' *************************************************************************************
         'Purpose: Terminate for connection and Disposing of objects

@@ -9,7 +9,7 @@ Imports System.Net.Sockets
 Partial Public Class frmFullParameters
     Inherits System.Windows.Forms.Form
 
-    Private Sub frm3XParameters_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFullParameters_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Every failing statement from here on is skipped and the next one runs, so a bad registry
         ' value, a decrypt failure or a failed bind leaves the rest of the form loaded and shows
         ' no error.
@@ -240,7 +240,7 @@ Partial Public Class frmFullParameters
         cancelform = False
         StatusStripCSD.Text = " Not connect"
         StatusStripTCP.Text = " Not connect"
-    End Sub 'frm3XParameters_Load
+    End Sub 'frmFullParameters_Load
 
     Private Sub CmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdExit.Click
         If CmdDisconnect.Enabled = True Then

@@ -37,7 +37,7 @@ Public Class frmSystemSetup
         End If
 
     End Sub
-    Private Sub frmUART_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmSystemSetup_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub
 End Class
