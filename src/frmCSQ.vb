@@ -850,7 +850,7 @@ ignore:
                     Dim Quote() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
                     Dim trimmedKey As String = key.TrimEnd(quote)
                     keystring = CLng(trimmedKey)
-                    K_encipher(keystring, seedstring, TxtLoginPassword.Text)
+                    encipher(keystring, seedstring, TxtLoginPassword.Text)
 
                     ' This is the second step of the exchange: key, seed and username go back in
                     ' one command, and the reply is again read after "$LOGIN: ".
@@ -893,7 +893,7 @@ ignore:
                 Dim Quote() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
                 Dim trimmedKey As String = key.TrimEnd(quote)
                 keystring = CLng(trimmedKey)
-                K_encipher(keystring, seedstring, TxtLoginPassword.Text)
+                encipher(keystring, seedstring, TxtLoginPassword.Text)
 
                 atcommand = "AT$LOGIN=2," + keystring.ToString + "," + seedstring.ToString + "," + TxtLoginUsername.Text
                 instring = askudp_string1(atcommand, "$LOGIN: ")
@@ -919,7 +919,7 @@ ignore:
                 Dim Quote() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
                 Dim trimmedKey As String = key.TrimEnd(quote)
                 keystring = CLng(trimmedKey)
-                K_encipher(keystring, seedstring, TxtLoginPassword.Text)
+                encipher(keystring, seedstring, TxtLoginPassword.Text)
 
                 atcommand = "AT$LOGIN=2," + keystring.ToString + "," + seedstring.ToString + "," + TxtLoginUsername.Text
                 instring = frmmodem.ask_string1(atcommand, "$LOGIN: ")

@@ -1428,7 +1428,7 @@ Public Class frmDota
                     tokenrem = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
                     samtoken = CLng(tokenrem)
                     With TxtLoginPassword
-                        K_encipher(samtoken, samtime, .Text)
+                        encipher(samtoken, samtime, .Text)
                     End With
                     ToReply = "AT$LOGIN=2," + samtoken.ToString + "," + samtime.ToString + "," + TxtLoginUsername.Text
                     response = asktcp_string1(ToReply, "$LOGIN: ")
@@ -1464,7 +1464,7 @@ Public Class frmDota
                 tokenrem = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
                 samtoken = CLng(tokenrem)
                 With TxtLoginPassword
-                    K_encipher(samtoken, samtime, .Text)
+                    encipher(samtoken, samtime, .Text)
                 End With
                 ToReply = "AT$LOGIN=2," + samtoken.ToString + "," + samtime.ToString + "," + TxtLoginUsername.Text
                 response = askudp_string1(ToReply, "$LOGIN: ")
@@ -1486,7 +1486,7 @@ Public Class frmDota
                 tokenrem = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
                 samtoken = CLng(tokenrem)
                 With TxtLoginPassword
-                    K_encipher(samtoken, samtime, .Text)
+                    encipher(samtoken, samtime, .Text)
                 End With
                 ToReply = "AT$LOGIN=2," + samtoken.ToString + "," + samtime.ToString + "," + TxtLoginUsername.Text
                 response = frmmodem.ask_string1(ToReply, "$LOGIN: ")

@@ -141,7 +141,7 @@ Partial Public Class frmFullParameters
                     enciphst = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
                     enciphered = CLng(enciphst)
 
-                    K_encipher(enciphered, serialno, TxtLoginPassword.Text)
+                    encipher(enciphered, serialno, TxtLoginPassword.Text)
 
                     sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
 
@@ -182,7 +182,7 @@ Partial Public Class frmFullParameters
                 enciphst = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
                 enciphered = CLng(enciphst)
 
-                K_encipher(enciphered, serialno, TxtLoginPassword.Text)
+                encipher(enciphered, serialno, TxtLoginPassword.Text)
 
                 sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
 
@@ -208,7 +208,7 @@ Partial Public Class frmFullParameters
 
                 enciphered = CLng(enciphst)
 
-                K_encipher(enciphered, serialno, TxtLoginPassword.Text)
+                encipher(enciphered, serialno, TxtLoginPassword.Text)
 
                 sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
 
@@ -262,7 +262,7 @@ Partial Public Class frmFullParameters
 
                                 enciphered = CLng(enciphst)
 
-                                K_encipher(enciphered, serialno, TxtLoginPassword.Text)
+                                encipher(enciphered, serialno, TxtLoginPassword.Text)
 
                                 sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
 
@@ -370,8 +370,8 @@ Partial Public Class frmFullParameters
             ser1 = Asc(Mid(avab, 9, 1)) * 16777216L + Asc(Mid(avab, 10, 1)) * 65536 + Asc(Mid(avab, 11, 1)) * 256 + Asc(Mid(avab, 12, 1))
             enc1 = Asc(Mid(avab, 13, 1)) * 16777216L + Asc(Mid(avab, 14, 1)) * 65536 + Asc(Mid(avab, 15, 1)) * 256 + Asc(Mid(avab, 16, 1))
 
-            K_encipher(ser0, enc0, TxtLoginPassword.Text)
-            K_encipher(ser1, enc1, TxtLoginPassword.Text)
+            encipher(ser0, enc0, TxtLoginPassword.Text)
+            encipher(ser1, enc1, TxtLoginPassword.Text)
 
             serialst = Hex(ser0)
             While Len(serialst) < 8

@@ -50,8 +50,8 @@ Partial Public Class frmFullParameters
 
         ' Bytes 0-7 and bytes 8-15 are handled as two separate 8-byte blocks with the same
         ' passkey.
-        DB_decipher(YL, YH, passkey)
-        DB_decipher(ZL, ZH, passkey)
+        decipher(YL, YH, passkey)
+        decipher(ZL, ZH, passkey)
 
         ' This unpacks each word back into four bytes, most significant first, matching the
         ' packing above.

@@ -736,7 +736,7 @@ DISCONNECTERR:
                     Response = Mid$(Response, InStr(Response, ",") + 1)
                     Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
                     key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
-                    K_encipher(key, sessionid, TxtLoginPassword.Text)
+                    encipher(key, sessionid, TxtLoginPassword.Text)
                     ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
 
                     Response = asktcp_string1(ATCommand, "$LOGIN: ")
@@ -773,7 +773,7 @@ DISCONNECTERR:
                 Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
                 key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
 
-                K_encipher(key, sessionid, TxtLoginPassword.Text)
+                encipher(key, sessionid, TxtLoginPassword.Text)
 
                 ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
 
@@ -796,7 +796,7 @@ DISCONNECTERR:
                 Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
                 key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
 
-                K_encipher(key, sessionid, TxtLoginPassword.Text)
+                encipher(key, sessionid, TxtLoginPassword.Text)
 
                 ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
 
@@ -830,7 +830,7 @@ DISCONNECTERR:
                             Response = Mid$(Response, InStr(Response, ",") + 1)
                             Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
                             key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
-                            K_encipher(key, sessionid, TxtLoginPassword.Text)
+                            encipher(key, sessionid, TxtLoginPassword.Text)
                             ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
                             If send_sms(ATCommand, TxtSam_Phoneno.Text) Then
 

@@ -11,7 +11,6 @@ Module module1
 #End Region
     Public UARTInbuff As String
     Public Function myIP() As System.Net.IPAddress
-        Dim adr As System.Net.IPAddress
         Dim IP() As System.Net.IPAddress
         Dim ipadrr As String
         Dim i As Integer
@@ -56,7 +55,6 @@ Module module1
     Public Function CRC16B(Buffer As String) As Long
         Dim i As Long
         Dim j As Integer
-        Dim n As Long
         Dim x As Long
 
         CRC16B = &HFFFF&
@@ -93,8 +91,7 @@ Module module1
             End If
         Next
 
-        GetLocalIP = AddressIP
-        Return GetLocalIP
+        Return AddressIP
 
     End Function
     Public Sub CenterForm(TheForm As System.Windows.Forms.Form)
@@ -121,7 +118,7 @@ Module module1
         g.Dispose()
         DrawLine = True
     End Function
-    Public Sub K_encipher(ByRef y As UInteger, ByRef z As UInteger, ByRef password As String)
+    Public Sub encipher(ByRef y As UInteger, ByRef z As UInteger, ByRef password As String)
         Dim lenkey As Byte, n As Byte, enpass As String, padn As Byte
         Dim k0 As UInteger, k1 As UInteger, k2 As UInteger, k3 As UInteger
         Dim sum As ULong, delta As ULong
@@ -152,7 +149,7 @@ Module module1
         Loop
     End Sub
 
-    Public Sub DB_decipher(ByRef y As UInteger, ByRef z As UInteger, ByRef password As String)
+    Public Sub decipher(ByRef y As UInteger, ByRef z As UInteger, ByRef password As String)
         Dim lenkey As Byte, n As Byte, enpass As String, padn As Byte
         Dim k0 As UInteger, k1 As UInteger, k2 As UInteger, k3 As UInteger
         Dim sum As ULong, delta As ULong
@@ -184,17 +181,17 @@ Module module1
 
     Public Function encrypt_datalen16(ByRef data As String, ByRef enkey As String) As String
         Dim endata As String = ""
-        Dim lsb, msb As String, hcmsb, hclsb As Byte, tmpn As Byte, junki As Integer, junkc As Byte
+        Dim hexpart As String, hcmsb, hclsb As Byte, padn As Byte, lendata As Byte
         Dim crc16res As Integer
         Dim datapart1, datapart2, datapart3, datapart4 As UInteger
 
-        junkc = Len(data)
-        If junkc >= 16 Then
+        lendata = Len(data)
+        If lendata >= 16 Then
             endata = Mid(data, 1, 16)
         Else
             endata = data
-            junkc = 16 - junkc
-            For tmpn = 1 To junkc
+            lendata = 16 - lendata
+            For padn = 1 To lendata
                 endata = endata & Chr(0)
             Next
         End If
@@ -206,61 +203,61 @@ Module module1
         datapart2 = (Asc(Mid(endata, 5, 1)) * &H1000000L + Asc(Mid(endata, 6, 1)) * &H10000 + Asc(Mid(endata, 7, 1)) * &H100 + Asc(Mid(endata, 8, 1)))
         datapart3 = (Asc(Mid(endata, 9, 1)) * &H1000000L + Asc(Mid(endata, 10, 1)) * &H10000 + Asc(Mid(endata, 11, 1)) * &H100 + Asc(Mid(endata, 12, 1)))
         datapart4 = (Asc(Mid(endata, 13, 1)) * &H1000000L + Asc(Mid(endata, 14, 1)) * &H10000 + Asc(Mid(endata, 15, 1)) * &H100 + Asc(Mid(endata, 16, 1)))
-        K_encipher([datapart1], [datapart2], enkey)
-        K_encipher([datapart3], [datapart4], enkey)
+        encipher(datapart1, datapart2, enkey)
+        encipher(datapart3, datapart4, enkey)
 
-        lsb = Hex(datapart1)
-        Do While Len(lsb) < 8
-            lsb = "0" & lsb
+        hexpart = Hex(datapart1)
+        Do While Len(hexpart) < 8
+            hexpart = "0" & hexpart
         Loop
-        endata = lsb
-        lsb = Hex(datapart2)
-        Do While Len(lsb) < 8
-            lsb = "0" & lsb
+        endata = hexpart
+        hexpart = Hex(datapart2)
+        Do While Len(hexpart) < 8
+            hexpart = "0" & hexpart
         Loop
-        endata = endata & lsb
+        endata = endata & hexpart
 
-        lsb = Hex(datapart3)
-        Do While Len(lsb) < 8
-            lsb = "0" & lsb
+        hexpart = Hex(datapart3)
+        Do While Len(hexpart) < 8
+            hexpart = "0" & hexpart
         Loop
-        endata = endata & lsb
+        endata = endata & hexpart
 
-        lsb = Hex(datapart4)
-        Do While Len(lsb) < 8
-            lsb = "0" & lsb
+        hexpart = Hex(datapart4)
+        Do While Len(hexpart) < 8
+            hexpart = "0" & hexpart
         Loop
-        endata = endata & lsb
-        lsb = Hex(hcmsb)
-        Do While Len(lsb) < 2
-            lsb = "0" & lsb
+        endata = endata & hexpart
+        hexpart = Hex(hcmsb)
+        Do While Len(hexpart) < 2
+            hexpart = "0" & hexpart
         Loop
-        endata = endata & lsb
+        endata = endata & hexpart
 
-        lsb = Hex(hclsb)
-        Do While Len(lsb) < 2
-            lsb = "0" & lsb
+        hexpart = Hex(hclsb)
+        Do While Len(hexpart) < 2
+            hexpart = "0" & hexpart
         Loop
-        endata = endata & lsb & "0000"
+        endata = endata & hexpart & "0000"
         encrypt_datalen16 = endata
     End Function
     Public Function decrypt_datalen16(ByRef endata As String, ByRef passkey As String)
 
         Dim datapart1(16) As Byte
         Dim datapart2, datapart3, datapart4, datapart5 As UInteger
-        Dim junki As Integer
-        Dim lochar, hichar As Byte
+        Dim i As Integer
+        Dim hinibble, lonibble As Byte
 
         On Error Resume Next
 
-        For junki = 0 To 15
-            lochar = Asc(Mid(endata, (junki * 2) + 1, 1))
-            hichar = Asc(Mid(endata, (junki * 2) + 2, 1))
-            If hichar >= Asc("0") And hichar <= Asc("9") Then hichar = hichar - 48
-            If hichar >= Asc("A") And hichar <= Asc("F") Then hichar = hichar - 55
-            If lochar >= Asc("0") And lochar <= Asc("9") Then lochar = lochar - 48
-            If lochar >= Asc("A") And lochar <= Asc("F") Then lochar = lochar - 55
-            datapart1(junki) = (lochar * 16) + hichar
+        For i = 0 To 15
+            hinibble = Asc(Mid(endata, (i * 2) + 1, 1))
+            lonibble = Asc(Mid(endata, (i * 2) + 2, 1))
+            If lonibble >= Asc("0") And lonibble <= Asc("9") Then lonibble = lonibble - 48
+            If lonibble >= Asc("A") And lonibble <= Asc("F") Then lonibble = lonibble - 55
+            If hinibble >= Asc("0") And hinibble <= Asc("9") Then hinibble = hinibble - 48
+            If hinibble >= Asc("A") And hinibble <= Asc("F") Then hinibble = hinibble - 55
+            datapart1(i) = (hinibble * 16) + lonibble
         Next
        
         'dimporting into ulong
@@ -269,8 +266,8 @@ Module module1
         datapart4 = (datapart1(8) * &H1000000& + datapart1(9) * &H10000& + datapart1(10) * &H100& + datapart1(11)) And &HFFFFFFFFL
         datapart5 = (datapart1(12) * &H1000000& + datapart1(13) * &H10000& + datapart1(14) * &H100& + datapart1(15)) And &HFFFFFFFFL
 
-        DB_decipher(datapart2, datapart3, passkey)
-        DB_decipher(datapart4, datapart5, passkey)
+        decipher(datapart2, datapart3, passkey)
+        decipher(datapart4, datapart5, passkey)
         datapart1(0) = datapart2 \ &H1000000
         datapart1(1) = (datapart2 And &HFF0000) \ &H10000
         datapart1(2) = (datapart2 And &HFF00&) \ &H100
@@ -290,8 +287,8 @@ Module module1
 
 
         decrypt_datalen16 = ""
-        For junki = 0 To 15
-            decrypt_datalen16 = decrypt_datalen16 & Chr(datapart1(junki))
+        For i = 0 To 15
+            decrypt_datalen16 = decrypt_datalen16 & Chr(datapart1(i))
         Next
 
     End Function

@@ -1,6 +1,6 @@
 ' Stand-in for the SAM3T modem (a device, not rebuilt), used for running and testing SAM3T Terminal.
 ' Cipher.vb: the unit's own block cipher and CRC, written from what SAM3T Terminal sends and reads
-' back (module1.K_encipher/DB_decipher, CRC16B, frmFullParameters.UpdateLogin and
+' back (module1.encipher/decipher, CRC16B, frmFullParameters.UpdateLogin and
 ' frmFullParameters.Decrypt_String_Len16). Deliberately not shared with the program's code.
 
 Public Module Cipher
