@@ -832,29 +832,29 @@ ignore:
                 Dim instring As String
                 instring = asktcp_string1(atcommand, "$LOGIN: ")
                 If Len(instring) > 0 Then
-                    Dim seed As String
-                    Dim seedstring As UInt32
-                    Dim keystring As UInt32
+                    Dim seedstr As String
+                    Dim seed As UInt32
+                    Dim key As UInt32
                     ' The reply after "$LOGIN: " is "seed,key". The seed is the text before the
                     ' first comma; the key is the rest with CR and LF stripped.
-                    seed = Mid(instring, 1, InStr(instring, ",") - 1)     ' get seed from response
+                    seedstr = Mid(instring, 1, InStr(instring, ",") - 1)     ' get seed from response
                     ' Only the last nine digits are kept so the value fits a UInt32. For example,
                     ' "12345678901" becomes "345678901", and 999,999,999 is below the
                     ' 4,294,967,295 limit.
-                    If Len(seed) > 9 Then
-                        seed = Mid(seed, Len(seed) - 9 + 1)    ' if seed value is too long, move pointer to start of longest num
+                    If Len(seedstr) > 9 Then
+                        seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)    ' if seed value is too long, move pointer to start of longest num
                     End If
-                    seedstring = CLng(seed)
+                    seed = CLng(seedstr)
                     instring = Mid(instring, InStr(instring, ",") + 1)
-                    Dim key As String = Mid(instring, 1)
-                    Dim Quote() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
-                    Dim trimmedKey As String = key.TrimEnd(quote)
-                    keystring = CLng(trimmedKey)
-                    encipher(keystring, seedstring, TxtLoginPassword.Text)
+                    Dim keystr As String = Mid(instring, 1)
+                    Dim lineEnds() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
+                    Dim trimmedKey As String = keystr.TrimEnd(lineEnds)
+                    key = CLng(trimmedKey)
+                    encipher(key, seed, TxtLoginPassword.Text)
 
                     ' This is the second step of the exchange: key, seed and username go back in
                     ' one command, and the reply is again read after "$LOGIN: ".
-                    atcommand = "AT$LOGIN=2," + keystring.ToString + "," + seedstring.ToString + "," + TxtLoginUsername.Text
+                    atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
                     instring = asktcp_string1(atcommand, "$LOGIN: ")
                     If StrComp(Mid(instring, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
                     End If
@@ -880,22 +880,22 @@ ignore:
             Dim instring As String
             instring = askudp_string1(atcommand, "$LOGIN: ")
             If Len(instring) > 0 Then
-                Dim seed As String
-                Dim seedstring As UInt32
-                Dim keystring As UInt32
-                seed = Mid(instring, 1, InStr(instring, ",") - 1)     ' get seed from response
-                If Len(seed) > 9 Then
-                    seed = Mid(seed, Len(seed) - 9 + 1)    ' if seed value is too long, move pointer to start of longest num
+                Dim seedstr As String
+                Dim seed As UInt32
+                Dim key As UInt32
+                seedstr = Mid(instring, 1, InStr(instring, ",") - 1)     ' get seed from response
+                If Len(seedstr) > 9 Then
+                    seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)    ' if seed value is too long, move pointer to start of longest num
                 End If
-                seedstring = CLng(seed)
+                seed = CLng(seedstr)
                 instring = Mid(instring, InStr(instring, ",") + 1)
-                Dim key As String = Mid(instring, 1)
-                Dim Quote() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
-                Dim trimmedKey As String = key.TrimEnd(quote)
-                keystring = CLng(trimmedKey)
-                encipher(keystring, seedstring, TxtLoginPassword.Text)
+                Dim keystr As String = Mid(instring, 1)
+                Dim lineEnds() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
+                Dim trimmedKey As String = keystr.TrimEnd(lineEnds)
+                key = CLng(trimmedKey)
+                encipher(key, seed, TxtLoginPassword.Text)
 
-                atcommand = "AT$LOGIN=2," + keystring.ToString + "," + seedstring.ToString + "," + TxtLoginUsername.Text
+                atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
                 instring = askudp_string1(atcommand, "$LOGIN: ")
                 If StrComp(Mid(instring, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
                 End If
@@ -906,22 +906,22 @@ ignore:
             Dim instring As String
             instring = frmmodem.ask_string1(atcommand, "$LOGIN: ")
             If Len(instring) > 0 Then
-                Dim seed As String
-                Dim seedstring As UInt32
-                Dim keystring As UInt32
-                seed = Mid(instring, 1, InStr(instring, ",") - 1)     ' get seed from response
-                If Len(seed) > 9 Then
-                    seed = Mid(seed, Len(seed) - 9 + 1)    ' if seed value is too long, move pointer to start of longest num
+                Dim seedstr As String
+                Dim seed As UInt32
+                Dim key As UInt32
+                seedstr = Mid(instring, 1, InStr(instring, ",") - 1)     ' get seed from response
+                If Len(seedstr) > 9 Then
+                    seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)    ' if seed value is too long, move pointer to start of longest num
                 End If
-                seedstring = CLng(seed)
+                seed = CLng(seedstr)
                 instring = Mid(instring, InStr(instring, ",") + 1)
-                Dim key As String = Mid(instring, 1)
-                Dim Quote() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
-                Dim trimmedKey As String = key.TrimEnd(quote)
-                keystring = CLng(trimmedKey)
-                encipher(keystring, seedstring, TxtLoginPassword.Text)
+                Dim keystr As String = Mid(instring, 1)
+                Dim lineEnds() As Char = {CChar(vbCr), CChar(vbLf)}    ' Carriage Return & LineFeed. 
+                Dim trimmedKey As String = keystr.TrimEnd(lineEnds)
+                key = CLng(trimmedKey)
+                encipher(key, seed, TxtLoginPassword.Text)
 
-                atcommand = "AT$LOGIN=2," + keystring.ToString + "," + seedstring.ToString + "," + TxtLoginUsername.Text
+                atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
                 instring = frmmodem.ask_string1(atcommand, "$LOGIN: ")
                 If StrComp(Mid(instring, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
                 End If

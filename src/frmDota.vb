@@ -1399,39 +1399,37 @@ Public Class frmDota
     End Sub
 
     Private Sub CmdLogIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdLogIn.Click
-        Dim ToReply, response As String
-        Dim samtime, samtoken As UInt32
+        Dim atcommand, response As String
+        Dim seed, key As UInt32
         Dim symencryptkey, enchallenge As UInt32
-        Dim timerem As String
-        Dim tokenrem As String
+        Dim seedstr As String
+        Dim keystr As String
         Dim buffer(200) As Byte
         On Error Resume Next
 
         CmdLogIn.Enabled = False
 
         If RadioButtonCOM.Checked Then
-            ToReply = "AT$LOGIN=2,,"
+            atcommand = "AT$LOGIN=2,,"
         Else
-            ToReply = "<" + "00000000>" + "AT$LOGIN=2,,"
+            atcommand = "<" + "00000000>" + "AT$LOGIN=2,,"
         End If
 
         If RadioButtonTCP.Checked Then
             If TCPClientSocket.Connected Then
-                response = asktcp_string1(ToReply, "$LOGIN: ")
+                response = asktcp_string1(atcommand, "$LOGIN: ")
                 If Len(response) > 0 Then
-                    timerem = Mid(response, 1, InStr(response, ",") - 1)
-                    If Len(timerem) > 9 Then
-                        timerem = Mid(timerem, Len(timerem) - 9 + 1)
+                    seedstr = Mid(response, 1, InStr(response, ",") - 1)
+                    If Len(seedstr) > 9 Then
+                        seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)
                     End If
-                    samtime = CLng(timerem)
+                    seed = CLng(seedstr)
                     response = Mid(response, InStr(response, ",") + 1)
-                    tokenrem = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
-                    samtoken = CLng(tokenrem)
-                    With TxtLoginPassword
-                        encipher(samtoken, samtime, .Text)
-                    End With
-                    ToReply = "AT$LOGIN=2," + samtoken.ToString + "," + samtime.ToString + "," + TxtLoginUsername.Text
-                    response = asktcp_string1(ToReply, "$LOGIN: ")
+                    keystr = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
+                    key = CLng(keystr)
+                    encipher(key, seed, TxtLoginPassword.Text)
+                    atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
+                    response = asktcp_string1(atcommand, "$LOGIN: ")
                     If StrComp(Mid(response, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
 
                     End If
@@ -1453,21 +1451,19 @@ Public Class frmDota
                 CmdLogIn.Enabled = True
                 Exit Sub
             End If
-            response = askudp_string1(ToReply, "$LOGIN: ")
+            response = askudp_string1(atcommand, "$LOGIN: ")
             If Len(response) > 0 Then
-                timerem = Mid(response, 1, InStr(response, ",") - 1)
-                If Len(timerem) > 9 Then
-                    timerem = Mid(timerem, Len(timerem) - 9 + 1)
+                seedstr = Mid(response, 1, InStr(response, ",") - 1)
+                If Len(seedstr) > 9 Then
+                    seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)
                 End If
-                samtime = CLng(timerem)
+                seed = CLng(seedstr)
                 response = Mid(response, InStr(response, ",") + 1)
-                tokenrem = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
-                samtoken = CLng(tokenrem)
-                With TxtLoginPassword
-                    encipher(samtoken, samtime, .Text)
-                End With
-                ToReply = "AT$LOGIN=2," + samtoken.ToString + "," + samtime.ToString + "," + TxtLoginUsername.Text
-                response = askudp_string1(ToReply, "$LOGIN: ")
+                keystr = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
+                key = CLng(keystr)
+                encipher(key, seed, TxtLoginPassword.Text)
+                atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
+                response = askudp_string1(atcommand, "$LOGIN: ")
                 If StrComp(Mid(response, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
 
                 End If
@@ -1475,29 +1471,27 @@ Public Class frmDota
         End If
 
         If RadioButtonCSD.Checked Then
-            response = frmmodem.ask_string1(ToReply, "$LOGIN: ")
+            response = frmmodem.ask_string1(atcommand, "$LOGIN: ")
             If Len(response) > 0 Then
-                timerem = Mid(response, 1, InStr(response, ",") - 1)
-                If Len(timerem) > 9 Then
-                    timerem = Mid(timerem, Len(timerem) - 9 + 1)
+                seedstr = Mid(response, 1, InStr(response, ",") - 1)
+                If Len(seedstr) > 9 Then
+                    seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)
                 End If
-                samtime = CLng(timerem)
+                seed = CLng(seedstr)
                 response = Mid(response, InStr(response, ",") + 1)
-                tokenrem = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
-                samtoken = CLng(tokenrem)
-                With TxtLoginPassword
-                    encipher(samtoken, samtime, .Text)
-                End With
-                ToReply = "AT$LOGIN=2," + samtoken.ToString + "," + samtime.ToString + "," + TxtLoginUsername.Text
-                response = frmmodem.ask_string1(ToReply, "$LOGIN: ")
+                keystr = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
+                key = CLng(keystr)
+                encipher(key, seed, TxtLoginPassword.Text)
+                atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
+                response = frmmodem.ask_string1(atcommand, "$LOGIN: ")
                 If StrComp(Mid(response, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
 
                 End If
             End If
         End If
         If RadioButtonCOM.Checked Then
-            ToReply = "AT$LOGIN=2," + TxtLoginUsername.Text + "," + TxtLoginPassword.Text
-            response = frmmodem.ask_string1(ToReply, "$LOGIN: SUCCESSFU")
+            atcommand = "AT$LOGIN=2," + TxtLoginUsername.Text + "," + TxtLoginPassword.Text
+            response = frmmodem.ask_string1(atcommand, "$LOGIN: SUCCESSFU")
             If Len(response) > 0 Then
 
             End If

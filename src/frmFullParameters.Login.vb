@@ -113,37 +113,37 @@ Partial Public Class frmFullParameters
     Private Sub CmdLogIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdLogIn.Click
         Dim ON_line(200) As Byte
         Dim sending_str, intext As String
-        Dim serialno, enciphered As UInteger
-        Dim serialst, enciphst As String
-        Dim ser2 As String
+        Dim seed, key As UInteger
+        Dim seedstr, keystr As String
+        Dim rxline As String
         On Error Resume Next
         CmdLogIn.Enabled = False
 
         sending_str = "AT$LOGIN=2,,"
 
         intext = ""
-        serialst = ""
-        enciphst = ""
+        seedstr = ""
+        keystr = ""
 
         If RadioButtonTCP.Checked = True Then
             If TCPClientSocket.Connected = True Then
                 intext = asktcp_string1(sending_str, "$LOGIN: ")
 
                 If Len(intext) > 0 Then
-                    serialst = Mid(intext, 1, InStr(intext, ",") - 1)
-                    If Len(serialst) > 9 Then
-                        serialst = Mid(serialst, Len(serialst) - 9 + 1)
+                    seedstr = Mid(intext, 1, InStr(intext, ",") - 1)
+                    If Len(seedstr) > 9 Then
+                        seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)
                     End If
-                    serialno = CLng(serialst)
+                    seed = CLng(seedstr)
 
                     intext = Mid(intext, InStr(intext, ",") + 1)
 
-                    enciphst = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
-                    enciphered = CLng(enciphst)
+                    keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                    key = CLng(keystr)
 
-                    encipher(enciphered, serialno, TxtLoginPassword.Text)
+                    encipher(key, seed, TxtLoginPassword.Text)
 
-                    sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
+                    sending_str = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
 
                     intext = asktcp_string1(sending_str, "$LOGIN: ")
                     If StrComp(Mid(intext, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
@@ -171,20 +171,20 @@ Partial Public Class frmFullParameters
             intext = askudp_string1(sending_str, "$LOGIN: ")
 
             If Len(intext) > 0 Then
-                serialst = Mid(intext, 1, InStr(intext, ",") - 1)
-                If Len(serialst) > 9 Then
-                    serialst = Mid(serialst, Len(serialst) - 9 + 1)
+                seedstr = Mid(intext, 1, InStr(intext, ",") - 1)
+                If Len(seedstr) > 9 Then
+                    seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)
                 End If
-                serialno = CLng(serialst)
+                seed = CLng(seedstr)
 
                 intext = Mid(intext, InStr(intext, ",") + 1)
 
-                enciphst = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
-                enciphered = CLng(enciphst)
+                keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                key = CLng(keystr)
 
-                encipher(enciphered, serialno, TxtLoginPassword.Text)
+                encipher(key, seed, TxtLoginPassword.Text)
 
-                sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
+                sending_str = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
 
                 intext = askudp_string1(sending_str, "$LOGIN: ")
                 If StrComp(Mid(intext, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
@@ -196,21 +196,21 @@ Partial Public Class frmFullParameters
             intext = frmmodem.ask_string1(sending_str, "$LOGIN: ")
 
             If Len(intext) > 0 Then
-                serialst = Mid(intext, 1, InStr(intext, ",") - 1)
-                If Len(serialst) > 9 Then
-                    serialst = Mid(serialst, Len(serialst) - 9 + 1)
+                seedstr = Mid(intext, 1, InStr(intext, ",") - 1)
+                If Len(seedstr) > 9 Then
+                    seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)
                 End If
-                serialno = CLng(serialst)
+                seed = CLng(seedstr)
 
                 intext = Mid(intext, InStr(intext, ",") + 1)
 
-                enciphst = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
 
-                enciphered = CLng(enciphst)
+                key = CLng(keystr)
 
-                encipher(enciphered, serialno, TxtLoginPassword.Text)
+                encipher(key, seed, TxtLoginPassword.Text)
 
-                sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
+                sending_str = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
 
                 intext = frmmodem.ask_string1(sending_str, "$LOGIN: ")
                 If StrComp(Mid(intext, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
@@ -228,7 +228,7 @@ Partial Public Class frmFullParameters
         End If
 
         If RadioButtonSMS.Checked = True Then
-            Dim y As Boolean
+            Dim gotreply As Boolean
 
             frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbNewLine)
             delay1((1))
@@ -236,56 +236,56 @@ Partial Public Class frmFullParameters
             If send_sms(sending_str, TxtSam_Phoneno.Text) = True Then
                 timer100ms = 150
                 UARTInbuff = ""
-                y = False
-                Do Until y = True Or timer100ms = 0 Or cancelform = True
+                gotreply = False
+                Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
 
                     Application.DoEvents()
                     If InStr(UARTInbuff, Chr(10)) <> 0 Then
 
-                        ser2 = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
+                        rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
                         UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
 
-                        If StrComp(Mid(ser2, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
+                        If StrComp(Mid(rxline, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
 
-                            intext = Mid(ser2, 9)
+                            intext = Mid(rxline, 9)
 
                             If Len(intext) > 0 Then
-                                serialst = Mid(intext, 1, InStr(intext, ",") - 1)
-                                If Len(serialst) > 9 Then
-                                    serialst = Mid(serialst, Len(serialst) - 9 + 1)
+                                seedstr = Mid(intext, 1, InStr(intext, ",") - 1)
+                                If Len(seedstr) > 9 Then
+                                    seedstr = Mid(seedstr, Len(seedstr) - 9 + 1)
                                 End If
-                                serialno = CLng(serialst)
+                                seed = CLng(seedstr)
 
                                 intext = Mid(intext, InStr(intext, ",") + 1)
 
-                                enciphst = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                                keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
 
-                                enciphered = CLng(enciphst)
+                                key = CLng(keystr)
 
-                                encipher(enciphered, serialno, TxtLoginPassword.Text)
+                                encipher(key, seed, TxtLoginPassword.Text)
 
-                                sending_str = "AT$LOGIN=2," & enciphered.ToString & "," & serialno.ToString & "," & TxtLoginUsername.Text
+                                sending_str = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
 
                                 If send_sms(sending_str, TxtSam_Phoneno.Text) = True Then
 
-                                    Do Until y = True Or timer100ms = 0 Or cancelform = True
+                                    Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
 
                                         Application.DoEvents()
                                         If InStr(UARTInbuff, Chr(10)) <> 0 Then
 
-                                            ser2 = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
+                                            rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
                                             UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
 
-                                            If StrComp(Mid(ser2, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
+                                            If StrComp(Mid(rxline, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
 
-                                                intext = Mid(ser2, 9)
+                                                intext = Mid(rxline, 9)
 
                                                 If Len(intext) > 0 Then
                                                     If StrComp(Mid(intext, 1, 10), "SUCCESSFUL", CompareMethod.Text) = 0 Then
 
                                                     End If
                                                 End If
-                                                y = True
+                                                gotreply = True
 
                                             End If
                                         End If
@@ -304,22 +304,22 @@ Partial Public Class frmFullParameters
 
     Private Sub UpdateLogin()
         Dim ON_line(200) As Byte
-        Dim sending_str, intext, serialst, enciphst As String
-        Dim tctu As Integer
+        Dim sending_str, intext, hexpart, enciphst As String
+        Dim crc16res As Integer
 
-        Dim tcuc, ecval As Byte
+        Dim hcmsb, ecval As Byte
         Dim loginparams As String
         Dim passbytes(16) As Byte
         On Error Resume Next
 
-        Dim x As Integer
-        Dim tcu As Byte
-        Dim y As Boolean
-        Dim ser2 As String
+        Dim padn As Integer
+        Dim hclsb As Byte
+        Dim gotreply As Boolean
+        Dim rxline As String
 
-        Dim enc0, enc1, ser0, ser1 As UInteger
+        Dim datapart1, datapart2, datapart3, datapart4 As UInteger
 
-        Dim avab As String
+        Dim endata As String
 
 
         If RadioButtonCOM.Checked = False Then
@@ -348,73 +348,73 @@ Partial Public Class frmFullParameters
             sending_str = "AT$LOGIN=" & loginparams & "," & TxtNewLoginUsername.Text & "," & TxtNewLoginPassword.Text
         Else
             'calculate crc16 and tag to password
-            Dim B As Byte
-            B = Len(TxtNewLoginPassword.Text)
-            If B >= 16 Then
-                avab = Mid(TxtNewLoginPassword.Text, 1, 16)
+            Dim lendata As Byte
+            lendata = Len(TxtNewLoginPassword.Text)
+            If lendata >= 16 Then
+                endata = Mid(TxtNewLoginPassword.Text, 1, 16)
             Else
-                avab = TxtNewLoginPassword.Text
-                B = 16 - B
-                For x = 1 To B
-                    avab = avab & Chr(0)
+                endata = TxtNewLoginPassword.Text
+                lendata = 16 - lendata
+                For padn = 1 To lendata
+                    endata = endata & Chr(0)
                 Next
             End If
 
 
-            tctu = CRC16B(avab)
-            tcu = tctu Mod 256
-            tcuc = (tctu \ 256) Mod 256
+            crc16res = CRC16B(endata)
+            hclsb = crc16res Mod 256
+            hcmsb = (crc16res \ 256) Mod 256
 
-            ser0 = Asc(Mid(avab, 1, 1)) * 16777216L + Asc(Mid(avab, 2, 1)) * 65536 + Asc(Mid(avab, 3, 1)) * 256 + Asc(Mid(avab, 4, 1))
-            enc0 = Asc(Mid(avab, 5, 1)) * 16777216L + Asc(Mid(avab, 6, 1)) * 65536 + Asc(Mid(avab, 7, 1)) * 256 + Asc(Mid(avab, 8, 1))
-            ser1 = Asc(Mid(avab, 9, 1)) * 16777216L + Asc(Mid(avab, 10, 1)) * 65536 + Asc(Mid(avab, 11, 1)) * 256 + Asc(Mid(avab, 12, 1))
-            enc1 = Asc(Mid(avab, 13, 1)) * 16777216L + Asc(Mid(avab, 14, 1)) * 65536 + Asc(Mid(avab, 15, 1)) * 256 + Asc(Mid(avab, 16, 1))
+            datapart1 = Asc(Mid(endata, 1, 1)) * 16777216L + Asc(Mid(endata, 2, 1)) * 65536 + Asc(Mid(endata, 3, 1)) * 256 + Asc(Mid(endata, 4, 1))
+            datapart2 = Asc(Mid(endata, 5, 1)) * 16777216L + Asc(Mid(endata, 6, 1)) * 65536 + Asc(Mid(endata, 7, 1)) * 256 + Asc(Mid(endata, 8, 1))
+            datapart3 = Asc(Mid(endata, 9, 1)) * 16777216L + Asc(Mid(endata, 10, 1)) * 65536 + Asc(Mid(endata, 11, 1)) * 256 + Asc(Mid(endata, 12, 1))
+            datapart4 = Asc(Mid(endata, 13, 1)) * 16777216L + Asc(Mid(endata, 14, 1)) * 65536 + Asc(Mid(endata, 15, 1)) * 256 + Asc(Mid(endata, 16, 1))
 
-            encipher(ser0, enc0, TxtLoginPassword.Text)
-            encipher(ser1, enc1, TxtLoginPassword.Text)
+            encipher(datapart1, datapart2, TxtLoginPassword.Text)
+            encipher(datapart3, datapart4, TxtLoginPassword.Text)
 
-            serialst = Hex(ser0)
-            While Len(serialst) < 8
-                serialst = "0" & serialst
+            hexpart = Hex(datapart1)
+            While Len(hexpart) < 8
+                hexpart = "0" & hexpart
             End While
-            avab = serialst
+            endata = hexpart
 
-            serialst = Hex(enc0)
-            While Len(serialst) < 8
-                serialst = "0" & serialst
+            hexpart = Hex(datapart2)
+            While Len(hexpart) < 8
+                hexpart = "0" & hexpart
             End While
-            avab = avab & serialst
+            endata = endata & hexpart
 
-            serialst = Hex(ser1)
-            While Len(serialst) < 8
-                serialst = "0" & serialst
+            hexpart = Hex(datapart3)
+            While Len(hexpart) < 8
+                hexpart = "0" & hexpart
             End While
-            avab = avab & serialst
+            endata = endata & hexpart
 
-            serialst = Hex(enc1)
-            While Len(serialst) < 8
-                serialst = "0" & serialst
+            hexpart = Hex(datapart4)
+            While Len(hexpart) < 8
+                hexpart = "0" & hexpart
             End While
-            avab = avab & serialst
+            endata = endata & hexpart
 
-            serialst = Hex(tcuc)
-            While Len(serialst) < 2
-                serialst = "0" & serialst
+            hexpart = Hex(hcmsb)
+            While Len(hexpart) < 2
+                hexpart = "0" & hexpart
             End While
-            avab = avab & serialst
+            endata = endata & hexpart
 
-            serialst = Hex(tcu)
-            While Len(serialst) < 2
-                serialst = "0" & serialst
+            hexpart = Hex(hclsb)
+            While Len(hexpart) < 2
+                hexpart = "0" & hexpart
             End While
-            avab = avab & serialst & "0000"
+            endata = endata & hexpart & "0000"
 
-            sending_str = "AT$LOGIN=" & loginparams & "," & TxtNewLoginUsername.Text & "," & avab
+            sending_str = "AT$LOGIN=" & loginparams & "," & TxtNewLoginUsername.Text & "," & endata
         End If
 
 
         intext = ""
-        serialst = ""
+        hexpart = ""
         enciphst = ""
 
         If RadioButtonTCP.Checked = True Then
@@ -477,24 +477,24 @@ Partial Public Class frmFullParameters
             If send_sms(sending_str, TxtSam_Phoneno.Text) = True Then
                 timer100ms = 150
                 UARTInbuff = ""
-                y = False
-                Do Until y = True Or timer100ms = 0 Or cancelform = True
+                gotreply = False
+                Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
 
                     Application.DoEvents()
                     If InStr(UARTInbuff, Chr(10)) <> 0 Then
 
-                        ser2 = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
+                        rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
                         UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
 
-                        If StrComp(Mid(ser2, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
+                        If StrComp(Mid(rxline, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
 
-                            intext = Mid(ser2, 9)
+                            intext = Mid(rxline, 9)
 
                             If StrComp(Mid(intext, 1, 32), "Saved login settings to flash...", CompareMethod.Text) = 0 Then
                                 TxtLoginPassword.Text = TxtNewLoginPassword.Text
 
                             End If
-                            y = True
+                            gotreply = True
                         End If
                     End If
                 Loop

@@ -716,9 +716,9 @@ DISCONNECTERR:
         Dim RxBuff(200) As Byte
         Dim retbuff As Boolean
         Dim key As UInt32
-        Dim sessionid As UInt32
-        Dim Randstr1 As String
-        Dim Randstr2 As String
+        Dim seed As UInt32
+        Dim seedstr As String
+        Dim keystr As String
         Dim rx_buff As String
 
         On Error Resume Next
@@ -730,14 +730,14 @@ DISCONNECTERR:
             If TCPClientSocket.Connected Then
                 Response = asktcp_string1(ATCommand, "$LOGIN: ")
                 If Len(Response) > 0 Then
-                    Randstr1 = Mid$(Response, 1, InStr(Response, ",") - 1)
-                    If Len(Randstr1) > 9 Then Randstr1 = Mid$(Randstr1, Len(Randstr1) - 9 + 1)
-                    sessionid = CLng(Randstr1)    'convert string to Uinteger (UInt32)
+                    seedstr = Mid$(Response, 1, InStr(Response, ",") - 1)
+                    If Len(seedstr) > 9 Then seedstr = Mid$(seedstr, Len(seedstr) - 9 + 1)
+                    seed = CLng(seedstr)    'convert string to Uinteger (UInt32)
                     Response = Mid$(Response, InStr(Response, ",") + 1)
-                    Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
-                    key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
-                    encipher(key, sessionid, TxtLoginPassword.Text)
-                    ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
+                    keystr = Mid$(Response, 1).TrimEnd(vbCrLf)
+                    key = CLng(keystr) 'convert string to Uinteger (UInt32)
+                    encipher(key, seed, TxtLoginPassword.Text)
+                    ATCommand = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
 
                     Response = asktcp_string1(ATCommand, "$LOGIN: ")
                     If StrComp(Mid$(Response, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
@@ -766,16 +766,16 @@ DISCONNECTERR:
 
 
             If Len(Response) > 0 Then
-                Randstr1 = Mid$(Response, 1, InStr(Response, ",") - 1)
-                If Len(Randstr1) > 9 Then Randstr1 = Mid$(Randstr1, Len(Randstr1) - 9 + 1)
-                sessionid = CLng(Randstr1)    'convert string to Uinteger (UInt32)
+                seedstr = Mid$(Response, 1, InStr(Response, ",") - 1)
+                If Len(seedstr) > 9 Then seedstr = Mid$(seedstr, Len(seedstr) - 9 + 1)
+                seed = CLng(seedstr)    'convert string to Uinteger (UInt32)
                 Response = Mid$(Response, InStr(Response, ",") + 1)
-                Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
-                key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
+                keystr = Mid$(Response, 1).TrimEnd(vbCrLf)
+                key = CLng(keystr) 'convert string to Uinteger (UInt32)
 
-                encipher(key, sessionid, TxtLoginPassword.Text)
+                encipher(key, seed, TxtLoginPassword.Text)
 
-                ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
+                ATCommand = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
 
                 Response = askudp_string1(ATCommand, "$LOGIN: ")
                 If StrComp(Mid$(Response, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
@@ -789,16 +789,16 @@ DISCONNECTERR:
 
 
             If Len(Response) > 0 Then
-                Randstr1 = Mid$(Response, 1, InStr(Response, ",") - 1)
-                If Len(Randstr1) > 9 Then Randstr1 = Mid$(Randstr1, Len(Randstr1) - 9 + 1)
-                sessionid = CLng(Randstr1)    'convert string to Uinteger (UInt32)
+                seedstr = Mid$(Response, 1, InStr(Response, ",") - 1)
+                If Len(seedstr) > 9 Then seedstr = Mid$(seedstr, Len(seedstr) - 9 + 1)
+                seed = CLng(seedstr)    'convert string to Uinteger (UInt32)
                 Response = Mid$(Response, InStr(Response, ",") + 1)
-                Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
-                key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
+                keystr = Mid$(Response, 1).TrimEnd(vbCrLf)
+                key = CLng(keystr) 'convert string to Uinteger (UInt32)
 
-                encipher(key, sessionid, TxtLoginPassword.Text)
+                encipher(key, seed, TxtLoginPassword.Text)
 
-                ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
+                ATCommand = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
 
                 Response = frmmodem.ask_string1(ATCommand, "$LOGIN: ")
                 If StrComp(Mid$(Response, 1, 10), "SUCCESSFUL", vbTextCompare) = 0 Then
@@ -824,14 +824,14 @@ DISCONNECTERR:
                     If StrComp(Mid$(rx_buff, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
                         Response = Mid$(rx_buff, 9)
                         If Len(Response) > 0 Then
-                            Randstr1 = Mid$(Response, 1, InStr(Response, ",") - 1)
-                            If Len(Randstr1) > 9 Then Randstr1 = Mid$(Randstr1, Len(Randstr1) - 9 + 1)
-                            sessionid = CLng(Randstr1)    'convert string to Uinteger (UInt32)
+                            seedstr = Mid$(Response, 1, InStr(Response, ",") - 1)
+                            If Len(seedstr) > 9 Then seedstr = Mid$(seedstr, Len(seedstr) - 9 + 1)
+                            seed = CLng(seedstr)    'convert string to Uinteger (UInt32)
                             Response = Mid$(Response, InStr(Response, ",") + 1)
-                            Randstr2 = Mid$(Response, 1).TrimEnd(vbCrLf)
-                            key = CLng(Randstr2) 'convert string to Uinteger (UInt32)
-                            encipher(key, sessionid, TxtLoginPassword.Text)
-                            ATCommand = "AT$LOGIN=2," & key.ToString & "," & sessionid.ToString & "," & TxtLoginUsername.Text
+                            keystr = Mid$(Response, 1).TrimEnd(vbCrLf)
+                            key = CLng(keystr) 'convert string to Uinteger (UInt32)
+                            encipher(key, seed, TxtLoginPassword.Text)
+                            ATCommand = "AT$LOGIN=2," & key.ToString & "," & seed.ToString & "," & TxtLoginUsername.Text
                             If send_sms(ATCommand, TxtSam_Phoneno.Text) Then
 
                                 While Not (retbuff Or timer100ms = 0 Or cancelform)
