@@ -109,7 +109,6 @@ no_username_password:
         End If
 
         If RadioButtonUDP.Checked Then
-            Dim instring As String
             Dim writebuff() As Byte = Encoding.ASCII.GetBytes(s + vbCr)
             RemoteUDPEndPoint = New IPEndPoint(IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             ' The receive is posted before the send so a fast reply is not missed.
@@ -143,7 +142,6 @@ no_username_password:
 
         If RadioButtonTCP.Checked Then
             If TCPClientSocket.Connected Then
-                Dim instring As String
                 ' TCP commands end with CR LF, while the serial command in this routine ends with
                 ' CR only.
                 Dim writebuff() As Byte = Encoding.ASCII.GetBytes(s + vbCr + vbLf)
@@ -212,12 +210,12 @@ no_username_password:
     End Function
 
     Private Sub UDPStreamReceiver(ByVal ar As IAsyncResult)
-        Dim asyncResult As Integer
+        Dim bytesRead As Integer
         Dim instring As String
         Try
-            asyncResult = UDPSocket.EndReceiveFrom(ar, RemoteUDPEndPoint)
-            Console.WriteLine("Data available: {0} ", asyncResult)
-            instring = Encoding.ASCII.GetString(readBuffer, 0, asyncResult)
+            bytesRead = UDPSocket.EndReceiveFrom(ar, RemoteUDPEndPoint)
+            Console.WriteLine("Data available: {0} ", bytesRead)
+            instring = Encoding.ASCII.GetString(readBuffer, 0, bytesRead)
             RaiseEvent LineReceived(instring)   '************* raise event **************
             ' Re-posting keeps a receive pending. Any exception, such as the one raised when the
             ' socket is closed, ends the loop silently.
@@ -702,14 +700,14 @@ no_username_password:
     End Sub
 
     Private Sub TCPStreamReceiver(ByVal ar As IAsyncResult)
-        Dim asyncResult As Integer
+        Dim bytesRead As Integer
         Dim instring As String
         Try
-            asyncResult = TCPClientSocket.EndReceiveFrom(ar, RemoteTCPEndPoint)
+            bytesRead = TCPClientSocket.EndReceiveFrom(ar, RemoteTCPEndPoint)
             ' Zero bytes means the remote side closed the connection. No new receive is posted, so
             ' the read loop ends here.
-            If asyncResult > 0 Then
-                instring = Encoding.ASCII.GetString(readBuffer, 0, asyncResult)
+            If bytesRead > 0 Then
+                instring = Encoding.ASCII.GetString(readBuffer, 0, bytesRead)
                 RaiseEvent LineReceived(instring)   '************* raise event **************
                 TCPClientSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteTCPEndPoint, New AsyncCallback(AddressOf TCPStreamReceiver), Nothing)
             Else

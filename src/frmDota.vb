@@ -212,7 +212,6 @@ Public Class frmDota
         Dim addr As UInt64
         Dim size As UInt64
         Dim addr16 As UInt64
-        Dim sizename As String
         Dim addrname As String
         Dim ext As String
         Dim file_info As FileInfo
@@ -309,7 +308,7 @@ Public Class frmDota
         Dim addr As UInt64
         Dim size As UInt64
         Dim addr16 As UInt64
-        Dim sizename As String
+        Dim vectors As String
 
         Dim addrname As String
         Dim ext As String
@@ -332,15 +331,15 @@ Public Class frmDota
         hFile = FreeFile()
         FileOpen(hFile, filename, OpenMode.Binary, OpenAccess.Read)
 
-        sizename = Space(8)
-        FileGet(hFile, sizename)        ' read the jump vector and starting address of the bin file pointed by jump vector
+        vectors = Space(8)
+        FileGet(hFile, vectors)        ' read the jump vector and starting address of the bin file pointed by jump vector
         FileClose(hFile)
 
-        addr16 = Asc(Mid(sizename, 1, 1)) + Asc(Mid(sizename, 2, 1)) * 256 + Asc(Mid(sizename, 3, 1)) * &H10000 + Asc(Mid(sizename, 4, 1)) * &H1000000
+        addr16 = Asc(Mid(vectors, 1, 1)) + Asc(Mid(vectors, 2, 1)) * 256 + Asc(Mid(vectors, 3, 1)) * &H10000 + Asc(Mid(vectors, 4, 1)) * &H1000000
 
         If addr16 > &H20000000 And addr16 <= &H20000000 + SAM3SD8_RAM_SIZE Then
             ' valid address range 
-            addr16 = Asc(Mid(sizename, 5, 1)) + Asc(Mid(sizename, 6, 1)) * 256 + Asc(Mid(sizename, 7, 1)) * &H10000 + Asc(Mid(sizename, 8, 1)) * &H1000000 ' jump address
+            addr16 = Asc(Mid(vectors, 5, 1)) + Asc(Mid(vectors, 6, 1)) * 256 + Asc(Mid(vectors, 7, 1)) * &H10000 + Asc(Mid(vectors, 8, 1)) * &H1000000 ' jump address
             ' valid jump address
             If addr16 > SAM3SD8_FLASH_ADDR + addr And addr16 < SAM3SD8_FLASH_ADDR + addr + size Then
                 Return True
@@ -461,9 +460,7 @@ Public Class frmDota
         Dim cmd As String
         Dim strtosend As String
 
-        Const response As String = "$FLASH SPACE"
-        Dim gotresponse, found As Boolean
-        Dim pos As Integer
+        Dim gotresponse As Boolean
         Dim user_data() As Byte
         Dim programsize As String
         Dim programaddr As String
@@ -546,11 +543,10 @@ Public Class frmDota
         Dim blocksize1 As Integer
         Dim filesize As Integer
         Dim bytesread As Integer
-        Dim timeelapsed As Long
         Dim timeremain As Long
-        Dim expireminutes As Long
-        Dim expireseconds As Long
-        Dim timeexpired As Long
+        Dim remainminutes As Long
+        Dim remainseconds As Long
+        Dim elapsedseconds As Long
         Dim startime As Date
         Dim timespan As System.TimeSpan
 
@@ -571,7 +567,6 @@ Public Class frmDota
         ProgressBar2.Enabled = True
         blockno = 1
         startime = Now
-        timeelapsed = filesize / 255
 
         Do Until EOF(hFile) Or CancelSend
             If filesize - Loc(hFile) <= blocksize Then blocksize1 = filesize - Loc(hFile) + 1
@@ -589,18 +584,16 @@ Public Class frmDota
 
             timespan = Now - startime
 
-            timeexpired = timespan.Minutes * 60 + (Now - startime).Seconds
+            elapsedseconds = timespan.Minutes * 60 + (Now - startime).Seconds
 
             TxtElapse.Text = (Now - startime).Minutes.ToString("0") & ":" & (Now - startime).Seconds.ToString("00")
 
-            timeelapsed = (timeexpired * (filesize - bytesread)) / bytesread
+            timeremain = (elapsedseconds * (filesize - bytesread)) / bytesread
 
-            timeremain = timeelapsed
+            remainminutes = timeremain \ 60
+            remainseconds = timeremain Mod 60
 
-            expireminutes = timeremain \ 60
-            expireseconds = timeremain Mod 60
-
-            TxtRemain.Text = (expireminutes).ToString("0") & ":" & (expireseconds).ToString("00")
+            TxtRemain.Text = (remainminutes).ToString("0") & ":" & (remainseconds).ToString("00")
             If Not Send_Xmodem_Block(temp, blocksize, blockno, MODE_CRC) And Not CancelSend Then
                 MsgBox("Error sending file", MsgBoxStyle.Exclamation, "SAM Update Manager")
                 CancelSend = True
@@ -710,7 +703,7 @@ Public Class frmDota
         Dim checksum As Byte
         Dim txstr As String
         Dim temp As String = Space(blocksize)
-        Dim mode_toggle As Integer
+        Dim sendcount As Integer
         Dim user_data() As Byte
         Dim blocktype As Byte
 
@@ -750,7 +743,7 @@ Public Class frmDota
         PSDInbuff = ""
         UARTInbuff = ""
 
-        mode_toggle = 0
+        sendcount = 0
         Send_Xmodem_Block = False
 
         Do Until Send_Xmodem_Block Or timer100ms = 0 Or CancelSend
@@ -758,15 +751,15 @@ Public Class frmDota
                 Timer2.Tag = 50
                 frmSam.SamSerialPort.Write(txstr)
             Else 'RadioButtonUDP.Checked or tcp connected
-                If mode_toggle < 2 Then
+                If sendcount < 2 Then
                     Timer2.Tag = 70
-                ElseIf mode_toggle < 4 Then
+                ElseIf sendcount < 4 Then
                     Timer2.Tag = 100
                 Else
                     Timer2.Tag = 150
                 End If
 
-                mode_toggle = mode_toggle + 1
+                sendcount = sendcount + 1
                 If RadioButtonUDP.Checked Then
                     UDPSocket.SendTo(user_data, 0, user_data.Length, Net.Sockets.SocketFlags.None, RemoteUDPEndPoint)
 
@@ -848,8 +841,8 @@ Public Class frmDota
     Private Sub UDPStreamReceiver(ByVal ar As IAsyncResult)
         Try
             Dim bytesRead As Integer = UDPSocket.EndReceiveFrom(ar, RemoteUDPEndPoint)
-            Dim tcpData As String = System.Text.Encoding.ASCII.GetString(readBuffer, 0, bytesRead)
-            RaiseEvent LineReceived(tcpData)
+            Dim udpData As String = System.Text.Encoding.ASCII.GetString(readBuffer, 0, bytesRead)
+            RaiseEvent LineReceived(udpData)
 
             UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
         Catch ex As Exception
@@ -859,7 +852,6 @@ Public Class frmDota
 
     Private Sub OnLineReceived(ByVal data As String)
         Try
-            Dim oldlen As Integer, cloneoldlen As Integer, dif As Integer
             ' The buffers are filled on the UI thread, where the waits cut and clear them.
             If TxtTerm.InvokeRequired Then TxtTerm.Invoke(New LineReceivedEventHandler(AddressOf OnLineReceived), New Object() {data}) : Exit Sub
             PSDInbuff = PSDInbuff & data
@@ -1317,9 +1309,6 @@ Public Class frmDota
         Loop
 
         frmSam.SamSerialPort.Write(Chr(27) & Chr(27) & Chr(27))
-
-        timer100ms = 10
-
 
         timer100ms = 30
         UARTInbuff = ""

@@ -121,25 +121,23 @@ Partial Public Class frmFullParameters
 
         ' *************************************************************************************
 
-        Dim TempHexIP As String
         ' Seven slots hold four octets with a dot between each pair.
         Dim TempIP(6) As String
 
         ' Str puts a leading space before a positive number, and Trim removes it so no spaces
         ' reach the dotted result.
-        TempIP(0) = Trim(Str(ASCIIToHex((Mid(Hex8IP, 1, 1))) * 16 +
-                             ASCIIToHex((Mid(Hex8IP, 2, 1)))))
+        TempIP(0) = Trim(Str(ASCIIToHex(Mid(Hex8IP, 1, 1)) * 16 +
+                             ASCIIToHex(Mid(Hex8IP, 2, 1))))
         TempIP(1) = "."
-        TempIP(2) = Trim(Str(ASCIIToHex((Mid(Hex8IP, 3, 1))) * 16 +
-                             ASCIIToHex((Mid(Hex8IP, 4, 1)))))
+        TempIP(2) = Trim(Str(ASCIIToHex(Mid(Hex8IP, 3, 1)) * 16 +
+                             ASCIIToHex(Mid(Hex8IP, 4, 1))))
         TempIP(3) = "."
-        TempIP(4) = Trim(Str(ASCIIToHex((Mid(Hex8IP, 5, 1))) * 16 +
-                             ASCIIToHex((Mid(Hex8IP, 6, 1)))))
+        TempIP(4) = Trim(Str(ASCIIToHex(Mid(Hex8IP, 5, 1)) * 16 +
+                             ASCIIToHex(Mid(Hex8IP, 6, 1))))
         TempIP(5) = "."
-        TempIP(6) = Trim(Str(ASCIIToHex((Mid(Hex8IP, 7, 1))) * 16 +
-                             ASCIIToHex((Mid(Hex8IP, 8, 1)))))
-        TempHexIP = String.Concat(TempIP)
-        Hex8toDotIP = TempHexIP
+        TempIP(6) = Trim(Str(ASCIIToHex(Mid(Hex8IP, 7, 1)) * 16 +
+                             ASCIIToHex(Mid(Hex8IP, 8, 1))))
+        Hex8toDotIP = String.Concat(TempIP)
 
     End Function
 
@@ -947,7 +945,7 @@ Partial Public Class frmFullParameters
     End Sub
 
     Private Function Send_CSD_Request_On(ByVal response As String) As Boolean
-        Dim Responsedummy As String
+        Dim replyline As String
         Dim flag As Boolean
 
 
@@ -962,7 +960,6 @@ Partial Public Class frmFullParameters
         ' This command ends with CR alone, like ATH, while ATD and the logoff command use CR LF.
         frmSam.SamSerialPort.Write("AT$CSDREMOTEREQUESTON" & vbCr)
 
-        timer100ms = 10
         timer100ms = 30
         UARTInbuff = ""
         flag = False
@@ -972,11 +969,11 @@ Partial Public Class frmFullParameters
 
             If InStr(UARTInbuff, vbLf) Then
 
-                Responsedummy = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                replyline = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
                 ' Only the start of a line is matched, ignoring case, so "$CSDREMOTEREQUEST: ON"
                 ' followed by anything still counts.
-                If StrComp(Mid(Responsedummy, 1, Len(response)), response, vbTextCompare) = 0 Then
+                If StrComp(Mid(replyline, 1, Len(response)), response, vbTextCompare) = 0 Then
                     flag = True
 
                 End If
@@ -988,7 +985,7 @@ Partial Public Class frmFullParameters
     End Function
 
     Private Function Toggle_CSD_Mode(ByVal response As String) As Boolean
-        Dim Responsedummy As String
+        Dim replyline As String
         Dim flag As Boolean
 
         timer100ms = 10
@@ -999,7 +996,6 @@ Partial Public Class frmFullParameters
         ' Three ESC characters are sent, and success is judged only by the reply line passed in.
         frmSam.SamSerialPort.Write(Chr(27) & Chr(27) & Chr(27))
 
-        timer100ms = 10
         timer100ms = 30
         UARTInbuff = ""
         flag = False
@@ -1009,9 +1005,9 @@ Partial Public Class frmFullParameters
 
             If InStr(UARTInbuff, vbLf) Then
 
-                Responsedummy = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                replyline = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
-                If StrComp(Mid(Responsedummy, 1, Len(response)), response, vbTextCompare) = 0 Then
+                If StrComp(Mid(replyline, 1, Len(response)), response, vbTextCompare) = 0 Then
                     flag = True
 
                 End If

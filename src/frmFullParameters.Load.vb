@@ -15,7 +15,7 @@ Partial Public Class frmFullParameters
         ' no error.
         On Error Resume Next
         Dim cypassword As String
-        Dim fgstatus As String
+        Dim sammode As String
         Dim pppauth As String
         Dim logmode As String
         Dim DDNSMode As String
@@ -86,7 +86,7 @@ Partial Public Class frmFullParameters
         TxtSam_ModemBreakTime.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "ModemBreakTime", "5")
 
         ' "0" selects modem, "1" GPRS and "2" GSM; other values select none of them.
-        fgstatus = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "SAMMode", "0")
+        sammode = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "SAMMode", "0")
 
         DDNSMode = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "DDNSMode", "0")
         TxtSam_DDNSHost.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "DDNSHost", Nothing)
@@ -165,14 +165,14 @@ Partial Public Class frmFullParameters
             RadioButtonTCPClient.Select()
         End If
 
-        If fgstatus = "0" Then
+        If sammode = "0" Then
             RadioButtonModem.Select()
         End If
-        If fgstatus = "1" Then
+        If sammode = "1" Then
             RadioButtonGPRS.Select()
         End If
 
-        If fgstatus = "2" Then
+        If sammode = "2" Then
             RadioButtonGSM.Select()
         End If
 

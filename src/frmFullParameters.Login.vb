@@ -231,7 +231,7 @@ Partial Public Class frmFullParameters
             Dim gotreply As Boolean
 
             frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbNewLine)
-            delay1((1))
+            delay1(1)
 
             If send_sms(sending_str, TxtSam_Phoneno.Text) = True Then
                 timer100ms = 150

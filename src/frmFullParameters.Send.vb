@@ -17,10 +17,10 @@ Partial Public Class frmFullParameters
         Dim YH As UInt32
         Dim ZL As UInt32
         Dim ZH As UInt32
-        Dim v As Byte
+        Dim hinibble As Byte
         Dim n As Integer
         Dim tempstr(16) As Byte
-        Dim dump As Byte
+        Dim lonibble As Byte
         Dim tempencstring(16) As Byte
         Dim templine As String
 
@@ -30,14 +30,14 @@ Partial Public Class frmFullParameters
         ' 16 bytes.
         n = 0
         Do
-            v = Asc(Mid(enstring, 2 * n + 1, 1))
-            dump = Asc(Mid(enstring, 2 * n + 2, 1))
-            If (dump >= 48 And dump <= 57) Then dump = dump - 48
-            If (dump >= 65 And dump <= 70) Then dump = dump - 55
-            If (v >= 48 And v <= 57) Then v = v - 48
-            If (v >= 65 And v <= 70) Then v = v - 55 '55=65-10
+            hinibble = Asc(Mid(enstring, 2 * n + 1, 1))
+            lonibble = Asc(Mid(enstring, 2 * n + 2, 1))
+            If (lonibble >= 48 And lonibble <= 57) Then lonibble = lonibble - 48
+            If (lonibble >= 65 And lonibble <= 70) Then lonibble = lonibble - 55
+            If (hinibble >= 48 And hinibble <= 57) Then hinibble = hinibble - 48
+            If (hinibble >= 65 And hinibble <= 70) Then hinibble = hinibble - 55 '55=65-10
             ' For example, "3F" gives v=3 and dump=15, so the byte is 3*16+15 = 63.
-            tempencstring(n) = v * 16 + dump
+            tempencstring(n) = hinibble * 16 + lonibble
             n += 1
         Loop While n <= 15
 
@@ -99,7 +99,6 @@ Partial Public Class frmFullParameters
     Private Sub CmdSend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdSend.Click
         Dim temp_str As String
         Dim line As String
-        Dim pp As Short
         Dim cmd_sent As Boolean
         Dim IP_Address As IPAddress
 
@@ -200,8 +199,7 @@ Partial Public Class frmFullParameters
             ' straight to the port as +CMT: lines.
             frmSam.SamSerialPort.Write("AT" + "+CMGF=1;+CNMI=2,2" + vbCrLf)
 
-            pp = 1
-            delay1(pp)
+            delay1(1)
 
 
             If send_sms(temp_str, TxtSam_Phoneno.Text) = True Then

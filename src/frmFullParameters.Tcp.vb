@@ -6,7 +6,6 @@ Partial Public Class frmFullParameters
     ''' before BeginConnect.
     ''' </summary>
     Private Sub TCPConnectCallBack(ByVal ar As IAsyncResult)
-        Dim Ex As Exception
         Try
             'Called when remote host answer to TCPClientSocket.BegingConnect
             'EndConnect must been done in this callback
@@ -25,11 +24,10 @@ Partial Public Class frmFullParameters
             Else
                 update_user_controls()
             End If
-        Catch ex0 As Exception
+        Catch ex As Exception
             'Some error occured !
-            Ex = ex0
             TCPClientSocket.Close()     ' the failed socket is not used again; Connect makes a new one
-            MsgBox(Ex.ToString)
+            MsgBox(ex.ToString)
             ' After a failed connect, Connected is False, so this puts the buttons back to the
             ' disconnected layout.
             If Me.CmdConnectTCP.InvokeRequired = True Then
@@ -69,18 +67,18 @@ Partial Public Class frmFullParameters
         End Try
     End Sub
     Private Sub TCPStreamReceiver(ByVal ar As IAsyncResult)
-        Dim nb As Integer
+        Dim bytesRead As Integer
         Dim linebuf As String
 
         'Called when there is incoming data from remote host.
         'We have to call EndReceive() when there is incomming data.
         Try
-            'EndReceive() gets number of read data into "nb" variable and return the incomming stream
+            'EndReceive() gets number of read data into "bytesRead" variable and return the incomming stream
 
-            nb = TCPClientSocket.EndReceiveFrom(ar, RemoteTCPEndPoint)
+            bytesRead = TCPClientSocket.EndReceiveFrom(ar, RemoteTCPEndPoint)
 
-            'nb = number of read byte(s)
-            If (nb > 0) Then
+            'bytesRead = number of read byte(s)
+            If (bytesRead > 0) Then
                 'For reading data stream, we have to keep reading from socket until there is no more data
                 'ready to read. This is the case when remote host as stop to send some data.
                 'There is no obvious way to know when remote host had done, the only one is to check when
@@ -94,7 +92,7 @@ Partial Public Class frmFullParameters
                 'Handle data
 
 
-                linebuf = System.Text.ASCIIEncoding.ASCII.GetString(readBuffer, 0, nb)
+                linebuf = System.Text.ASCIIEncoding.ASCII.GetString(readBuffer, 0, bytesRead)
                 ' Raised on the socket's callback thread, not the UI thread, so handlers must
                 ' marshal before touching controls. One event carries one receive's bytes, which
                 ' may hold part of a line or several lines. ASCII decoding turns any byte above

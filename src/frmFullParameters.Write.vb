@@ -7,11 +7,11 @@ Partial Public Class frmFullParameters
         On Error Resume Next
         Dim atstr As String
         Dim passwdstr As String
-        Dim waitcount As Boolean
+        Dim gotreply As Boolean
         Dim instring As String
         Dim dllogstr As String
-        Dim tcplogstr As String
-        Dim logmodestr As String
+        Dim tcpmodestr As String
+        Dim sammodestr As String
         Dim ddnsstr As String
         Dim smsenablestr As String
         Dim dialenablestr As String
@@ -35,19 +35,19 @@ Partial Public Class frmFullParameters
             dllogstr = "0"
         End If
         If RadioButtonTCPClient.Checked = True Then
-            tcplogstr = "1"
+            tcpmodestr = "1"
         Else
-            tcplogstr = "0"
+            tcpmodestr = "0"
         End If
-        logmodestr = "0"
+        sammodestr = "0"
         If RadioButtonModem.Checked = True Then
-            logmodestr = "0"
+            sammodestr = "0"
         End If
         If RadioButtonGPRS.Checked = True Then
-            logmodestr = "1"
+            sammodestr = "1"
         End If
         If RadioButtonGSM.Checked = True Then
-            logmodestr = "2"
+            sammodestr = "2"
         End If
         If ChkDDNS.Checked = True Then
             ddnsstr = "1"
@@ -95,7 +95,7 @@ Partial Public Class frmFullParameters
         ",LTCPPORT=" & TxtSam_LTCPPort.Text & _
         ",RTCPIP=" & TxtSam_RTCPIP.Text & _
         ",RTCPPORT=" & TxtSam_RTCPPort.Text & _
-        ",TCPMODE=" & tcplogstr & _
+        ",TCPMODE=" & tcpmodestr & _
         ",LOGENABLE=" & dllogstr & _
         ",LUDPPORT=" & TxtSam_LUDPPort.Text & _
         ",RUDPIP=" & TxtSam_RUDPIP.Text & _
@@ -108,7 +108,7 @@ Partial Public Class frmFullParameters
         ",BAUDRATE=" & CboSam_Baudrate.Text & _
         ",DATALEN=" & CboSam_Datalen.Text & _
         ",PARITY=" & CboSam_Parity.Text & _
-        ",SAMMODE=" & logmodestr & _
+        ",SAMMODE=" & sammodestr & _
         ",PDNSIP=" & TxtSam_PDNSIP.Text & _
         ",SDNSIP=" & TxtSam_SDNSIP.Text & _
         ",DNSTTL=" & TxtSam_DNSTTL.Text & _
@@ -151,14 +151,14 @@ Partial Public Class frmFullParameters
 
             timer100ms = 50
             UARTInbuff = ""
-            waitcount = False
-            Do Until waitcount = True Or timer100ms = 0 Or cancelform = True
+            gotreply = False
+            Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                 Application.DoEvents()
                 If InStr(UARTInbuff, Chr(10)) Then
                     instring = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
                     If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
-                        waitcount = True
+                        gotreply = True
                     End If
                 End If
             Loop
@@ -190,14 +190,14 @@ Partial Public Class frmFullParameters
             UDPSocket.SendTo(arrTxbytes, 0, arrTxbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
             timer100ms = 100
             PSDInbuff = ""
-            waitcount = False
-            Do Until waitcount = True Or timer100ms = 0 Or cancelform = True
+            gotreply = False
+            Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                 Application.DoEvents()
                 If InStr(PSDInbuff, Chr(10)) Then
                     instring = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
                     PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
                     If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
-                        waitcount = True
+                        gotreply = True
                     End If
                 End If
             Loop
@@ -210,14 +210,14 @@ Partial Public Class frmFullParameters
                 TCPClientSocket.Send(arrTxbytes, 0, arrTxbytes.Length, SocketFlags.None)
                 timer100ms = 100
                 PSDInbuff = ""
-                waitcount = False
-                Do Until waitcount = True Or timer100ms = 0 Or cancelform = True
+                gotreply = False
+                Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                     Application.DoEvents()
                     If InStr(PSDInbuff, Chr(10)) Then
                         instring = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
                         PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
                         If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
-                            waitcount = True
+                            gotreply = True
                         End If
                     End If
                 Loop
@@ -234,7 +234,7 @@ Partial Public Class frmFullParameters
             If Len(TxtSam_APN.Text) > 0 Then atstr = atstr & "APN=" & TxtSam_APN.Text & ","
             If Len(TxtSam_Username.Text) > 0 Then atstr = atstr & "USERNAME=" & TxtSam_Username.Text & ","
             If Len(TxtSam_Password.Text) > 0 Then atstr = atstr & "PASSWORD=" & TxtSam_Password.Text & ","
-            atstr = atstr & "SAMMODE=" & logmodestr
+            atstr = atstr & "SAMMODE=" & sammodestr
 
             If Len(TxtSam_Phoneno.Text) < 10 Then
 
@@ -262,14 +262,14 @@ Partial Public Class frmFullParameters
 
                 timer100ms = 150
                 UARTInbuff = ""
-                waitcount = False
-                Do Until waitcount = True Or timer100ms = 0 Or cancelform = True
+                gotreply = False
+                Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                     Application.DoEvents()
                     If InStr(UARTInbuff, Chr(10)) Then
                         instring = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
                         UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
                         If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
-                            waitcount = True
+                            gotreply = True
                         End If
                     End If
                 Loop
@@ -283,7 +283,7 @@ Partial Public Class frmFullParameters
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "RTCPIP", TxtSam_RTCPIP.Text)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "RTCPPort", TxtSam_RTCPPort.Text)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LTCPPort", TxtSam_LTCPPort.Text)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "TCPMode", tcplogstr)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "TCPMode", tcpmodestr)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "LogMode", dllogstr)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "RUDPIP", TxtSam_RUDPIP.Text)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "RUDPPort", TxtSam_RUDPPort.Text)
@@ -296,7 +296,7 @@ Partial Public Class frmFullParameters
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "BaudRate", CboSam_Baudrate.Text)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "DataLen", CboSam_Datalen.Text)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "Parity", CboSam_Parity.Text)
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "SAMMode", logmodestr)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "SAMMode", sammodestr)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "DDNSMode", ddnsstr)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "DDNSHost", TxtSam_DDNSHost.Text)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\SAM3TTerminal", "DDNSUsername", TxtSam_DDNSUsername.Text)

@@ -206,17 +206,16 @@ step_detect_end:
 
         Dim login_str As String
         Dim onecommand As String
-        Dim timeout As Boolean
-        timeout = False
+        Dim answered As Boolean
+        answered = False
 
-        Dim NoATetryCount As Integer
-        NoATetryCount = 0
-        ' The timeout flag really means an answer was seen. Each window that ends without one
-        ' resends ATE1.
-        Do Until (timeout Or (NoATetryCount = 3))
+        Dim retryCount As Integer
+        retryCount = 0
+        ' Each window that ends without an answer resends ATE1.
+        Do Until (answered Or (retryCount = 3))
             timer100ms = 5
             UARTInbuff = ""
-            Do Until (timeout Or timer100ms = 0 Or CancelDetect = True)
+            Do Until (answered Or timer100ms = 0 Or CancelDetect = True)
 
                 ' DoEvents lets Timer1 tick. Without it timer100ms never reaches 0 and this wait
                 ' never ends.
@@ -228,7 +227,7 @@ step_detect_end:
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
 
                     If StrComp(Mid(login_str, 1, 2), "OK", CompareMethod.Text) = 0 Then
-                        timeout = True
+                        answered = True
                         check_speed = 1
                         Exit Function
                     End If
@@ -242,7 +241,7 @@ step_detect_end:
                         Dim atreply As String
                         atreply = ask_string3(onecommand, "$LOGIN: SUCCESSFU", "$LOGIN: FAILE")
                         If InStr(atreply, "$LOGIN: SUCCESSFU") > 0 Then
-                            timeout = True
+                            answered = True
                             check_speed = 2
 
                             ' Credentials are stored only after a successful login, with the
@@ -267,9 +266,9 @@ step_detect_end:
             Loop
 
             ' Try again...
-            If (timeout = False) Then
+            If (answered = False) Then
                 frmSam.SamSerialPort.Write("ATE1" & vbCrLf)
-                NoATetryCount = NoATetryCount + 1
+                retryCount = retryCount + 1
             End If
 
         Loop
