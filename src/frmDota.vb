@@ -373,7 +373,7 @@ Public Class frmDota
         Dim pos As Integer
         Dim user_data() As Byte
 
-        strtosend = cmd & Chr(13)
+        strtosend = cmd & vbCr
         If RadioButtonCOM.Checked Or RadioButtonCSD.Checked Then
 
             timer100ms = 100
@@ -402,7 +402,7 @@ Public Class frmDota
                         sam_program_addr = Val("&H" & Mid(UARTInbuff, 25, 8) & "&")
                         sam_program_size = Val("&H" & Mid(UARTInbuff, 33, 8) & "&")
                         sam_data_size = Val("&H" & Mid(UARTInbuff, 41, 8) & "&")
-                        sam_firmware_version = Mid(UARTInbuff, 49, InStr(UARTInbuff, Chr(13)) - 49)
+                        sam_firmware_version = Mid(UARTInbuff, 49, InStr(UARTInbuff, vbCr) - 49)
                     End If
                 Loop
             Loop
@@ -437,7 +437,7 @@ Public Class frmDota
                         sam_program_addr = Val("&H" & Mid(PSDInbuff, 25, 8) & "&")
                         sam_program_size = Val("&H" & Mid(PSDInbuff, 33, 8) & "&")
                         sam_data_size = Val("&H" & Mid(PSDInbuff, 41, 8) & "&")
-                        sam_firmware_version = Mid(PSDInbuff, 49, InStr(PSDInbuff, Chr(13)) - 49)
+                        sam_firmware_version = Mid(PSDInbuff, 49, InStr(PSDInbuff, vbCr) - 49)
                     End If
                 Loop
             Loop
@@ -470,7 +470,7 @@ Public Class frmDota
 
 
         cmd = "AT$DOWNLOADPROGRAM="
-        strtosend = cmd & programsize & "," & programaddr & Chr(13)
+        strtosend = cmd & programsize & "," & programaddr & vbCr
 
         If RadioButtonCOM.Checked Or RadioButtonCSD.Checked Then
 
@@ -634,7 +634,7 @@ Public Class frmDota
 
 
         cmd = "AT$INSTALLDOWNLOAD"
-        strtosend = cmd & Chr(13)
+        strtosend = cmd & vbCr
         If RadioButtonCOM.Checked Or RadioButtonCSD.Checked Then
 
             timer100ms = 100
@@ -724,12 +724,12 @@ Public Class frmDota
             crcl = crc16 Mod &H100S
             crch = (crc16 \ &H100S) Mod &H100S
 
-            txstr = txstr & blocksize + 5 & Chr(13) & Chr(blocktype) & Chr(blockno) & Chr(&HFFS - blockno) & temp & Chr(crch) & Chr(crcl)
+            txstr = txstr & blocksize + 5 & vbCr & Chr(blocktype) & Chr(blockno) & Chr(&HFFS - blockno) & temp & Chr(crch) & Chr(crcl)
 
 
         Else
             checksum = module1.Checksum(temp)
-            txstr = txstr & blocksize + 4 & Chr(13) & Chr(blocktype) & Chr(blockno) & Chr(&HFFS - blockno) & temp & Chr(checksum)
+            txstr = txstr & blocksize + 4 & vbCr & Chr(blocktype) & Chr(blockno) & Chr(&HFFS - blockno) & temp & Chr(checksum)
 
         End If
         user_data = System.Text.Encoding.Default.GetBytes(txstr)
@@ -1338,7 +1338,7 @@ Public Class frmDota
         Dim gotresponse As Boolean
 
         CmdHangUp.Enabled = False
-        frmSam.SamSerialPort.Write("ATH" & Chr(13))
+        frmSam.SamSerialPort.Write("ATH" & vbCr)
 
         timer100ms = 30
 
@@ -1414,7 +1414,7 @@ Public Class frmDota
                     End If
                     seed = CLng(seedstr)
                     response = Mid(response, InStr(response, ",") + 1)
-                    keystr = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
+                    keystr = Mid(response, 1).TrimEnd(vbCr, vbLf)
                     key = CLng(keystr)
                     encipher(key, seed, TxtLoginPassword.Text)
                     atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
@@ -1448,7 +1448,7 @@ Public Class frmDota
                 End If
                 seed = CLng(seedstr)
                 response = Mid(response, InStr(response, ",") + 1)
-                keystr = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
+                keystr = Mid(response, 1).TrimEnd(vbCr, vbLf)
                 key = CLng(keystr)
                 encipher(key, seed, TxtLoginPassword.Text)
                 atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text
@@ -1468,7 +1468,7 @@ Public Class frmDota
                 End If
                 seed = CLng(seedstr)
                 response = Mid(response, InStr(response, ",") + 1)
-                keystr = Mid(response, 1).TrimEnd(Chr(13), Chr(10))
+                keystr = Mid(response, 1).TrimEnd(vbCr, vbLf)
                 key = CLng(keystr)
                 encipher(key, seed, TxtLoginPassword.Text)
                 atcommand = "AT$LOGIN=2," + key.ToString + "," + seed.ToString + "," + TxtLoginUsername.Text

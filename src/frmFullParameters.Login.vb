@@ -73,19 +73,19 @@ Partial Public Class frmFullParameters
 
         Do Until timer100ms = 0
             Application.DoEvents()
-            If InStr(UARTInbuff, Chr(10)) <> 0 Then
-                ansyy = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+            If InStr(UARTInbuff, vbLf) <> 0 Then
+                ansyy = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
                 If StrComp(Mid(ansyy, 1, 12), "SAM Reset...", CompareMethod.Text) = 0 Then
                     timer100ms = 0
 
                 End If
             End If
 
-            If InStr(PSDInbuff, Chr(10)) <> 0 Then
+            If InStr(PSDInbuff, vbLf) <> 0 Then
 
-                ansyy = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
-                PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
+                ansyy = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                 If StrComp(Mid(ansyy, 1, 12), "SAM Reset...", CompareMethod.Text) = 0 Then
                     timer100ms = 0
 
@@ -138,7 +138,7 @@ Partial Public Class frmFullParameters
 
                     intext = Mid(intext, InStr(intext, ",") + 1)
 
-                    keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                    keystr = Mid(intext, 1).TrimEnd(vbCr, vbLf)
                     key = CLng(keystr)
 
                     encipher(key, seed, TxtLoginPassword.Text)
@@ -179,7 +179,7 @@ Partial Public Class frmFullParameters
 
                 intext = Mid(intext, InStr(intext, ",") + 1)
 
-                keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                keystr = Mid(intext, 1).TrimEnd(vbCr, vbLf)
                 key = CLng(keystr)
 
                 encipher(key, seed, TxtLoginPassword.Text)
@@ -204,7 +204,7 @@ Partial Public Class frmFullParameters
 
                 intext = Mid(intext, InStr(intext, ",") + 1)
 
-                keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                keystr = Mid(intext, 1).TrimEnd(vbCr, vbLf)
 
                 key = CLng(keystr)
 
@@ -240,10 +240,10 @@ Partial Public Class frmFullParameters
                 Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
 
                     Application.DoEvents()
-                    If InStr(UARTInbuff, Chr(10)) <> 0 Then
+                    If InStr(UARTInbuff, vbLf) <> 0 Then
 
-                        rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                        UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+                        rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                        UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                         If StrComp(Mid(rxline, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
 
@@ -258,7 +258,7 @@ Partial Public Class frmFullParameters
 
                                 intext = Mid(intext, InStr(intext, ",") + 1)
 
-                                keystr = Mid(intext, 1).TrimEnd(Chr(13), Chr(10))
+                                keystr = Mid(intext, 1).TrimEnd(vbCr, vbLf)
 
                                 key = CLng(keystr)
 
@@ -271,10 +271,10 @@ Partial Public Class frmFullParameters
                                     Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
 
                                         Application.DoEvents()
-                                        If InStr(UARTInbuff, Chr(10)) <> 0 Then
+                                        If InStr(UARTInbuff, vbLf) <> 0 Then
 
-                                            rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                                            UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+                                            rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                                            UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                                             If StrComp(Mid(rxline, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
 
@@ -356,7 +356,7 @@ Partial Public Class frmFullParameters
                 endata = TxtNewLoginPassword.Text
                 lendata = 16 - lendata
                 For padn = 1 To lendata
-                    endata = endata & Chr(0)
+                    endata = endata & vbNullChar
                 Next
             End If
 
@@ -481,10 +481,10 @@ Partial Public Class frmFullParameters
                 Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
 
                     Application.DoEvents()
-                    If InStr(UARTInbuff, Chr(10)) <> 0 Then
+                    If InStr(UARTInbuff, vbLf) <> 0 Then
 
-                        rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                        UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+                        rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                        UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                         If StrComp(Mid(rxline, 1, 8), "$LOGIN: ", CompareMethod.Text) = 0 Then
 

@@ -1,6 +1,5 @@
 Partial Class frmFullParameters
 	Inherits System.Windows.Forms.Form
-#Region "Windows Form Designer generated code "
 	Private Sub CmdRead_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdRead.Click
 		Dim TempProtocol As Object
 		Dim SamInBuff As String
@@ -131,21 +130,21 @@ Partial Class frmFullParameters
 				UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 				
 				' extract parameters from sms
-				If StrComp(Mid(SamInBuff, 1, 5), "+CMT:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 5), "+CMT:", vbTextCompare) = 0 Then
 					' An incoming SMS header restarts the 20 s wait so the message text on the
 					' following line has time to arrive.
 					timer100ms = 200 '20 secs
 				End If
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 12), "$PARAMETERS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 12), "$PARAMETERS:", vbTextCompare) = 0 Then
 					' The rest of the buffer after the header line is passed, not the header line
 					' itself.
 					parse_parameters(UARTInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -156,12 +155,12 @@ Partial Class frmFullParameters
 				PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 12), "$PARAMETERS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 12), "$PARAMETERS:", vbTextCompare) = 0 Then
 					parse_parameters(PSDInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -220,12 +219,12 @@ Partial Class frmFullParameters
 				UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 6), "$DDNS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 6), "$DDNS:", vbTextCompare) = 0 Then
 					parse_parameters(UARTInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -236,12 +235,12 @@ Partial Class frmFullParameters
 				PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 6), "$DDNS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 6), "$DDNS:", vbTextCompare) = 0 Then
 					parse_parameters(PSDInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -315,17 +314,17 @@ Partial Class frmFullParameters
 				UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 				
 				' extract parameters from sms
-				If StrComp(Mid(SamInBuff, 1, 5), "+CMT:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 5), "+CMT:", vbTextCompare) = 0 Then
 					timer100ms = 200 '20 secs
 				End If
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 7), "$LGSMS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 7), "$LGSMS:", vbTextCompare) = 0 Then
 					parse_parameters(UARTInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -336,12 +335,12 @@ Partial Class frmFullParameters
 				PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 7), "$LGSMS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 7), "$LGSMS:", vbTextCompare) = 0 Then
 					parse_parameters(PSDInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -414,12 +413,12 @@ Partial Class frmFullParameters
 				UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 				
 				' extract parameters from sms
-				If StrComp(Mid(SamInBuff, 1, 5), "+CMT:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 5), "+CMT:", vbTextCompare) = 0 Then
 					timer100ms = 200 '20 secs
 				End If
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 11), "$MODEMLOG: ", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 11), "$MODEMLOG: ", vbTextCompare) = 0 Then
 					If Mid(SamInBuff, 12, 1) = "0" Then
 						ChkLogModem.Checked = False
 					End If
@@ -432,7 +431,7 @@ Partial Class frmFullParameters
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -443,7 +442,7 @@ Partial Class frmFullParameters
 				PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 11), "$MODEMLOG: ", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 11), "$MODEMLOG: ", vbTextCompare) = 0 Then
 					If Mid(SamInBuff, 12, 1) = "0" Then
 						ChkLogModem.Checked = False
 					End If
@@ -454,7 +453,7 @@ Partial Class frmFullParameters
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -512,12 +511,12 @@ Partial Class frmFullParameters
 				UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 8), "$ACCESS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 8), "$ACCESS:", vbTextCompare) = 0 Then
 					parse_parameters(UARTInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -528,12 +527,12 @@ Partial Class frmFullParameters
 				PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 8), "$ACCESS:", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 8), "$ACCESS:", vbTextCompare) = 0 Then
 					parse_parameters(PSDInbuff)
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -591,7 +590,7 @@ Partial Class frmFullParameters
 				UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 8), "$LOGIN: ", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
 					' Position 9 holds the login flag. A value other than "0" or "1" leaves
 					' ChkLogin unchanged.
 					If Mid(SamInBuff, 9, 1) = "0" Then
@@ -632,7 +631,7 @@ Partial Class frmFullParameters
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -643,7 +642,7 @@ Partial Class frmFullParameters
 				PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
 				
 				' extract parameters
-				If StrComp(Mid(SamInBuff, 1, 8), "$LOGIN: ", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 8), "$LOGIN: ", vbTextCompare) = 0 Then
 					If Mid(SamInBuff, 9, 1) = "0" Then
 						ChkLogin.Checked = False
 					End If
@@ -670,7 +669,7 @@ Partial Class frmFullParameters
 				End If
 				
 				' 0r logged out message?
-				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", 1) = 0 Then
+				If StrComp(Mid(SamInBuff, 1, 14), "Required Login", vbTextCompare) = 0 Then
 					timer100ms = 0 'zero the timer
 					GoTo complete
 				End If
@@ -684,5 +683,4 @@ complete:
 		CmdRead.Enabled = True 'Enable cmdread button
 	End Sub
 	
-#End Region 
 End Class

@@ -110,7 +110,7 @@ Partial Public Class frmFullParameters
         temp_str = txtSend.Text
 
         If RadioButtonCSD.Checked = True Or RadioButtonCOM.Checked = True Then
-            frmSam.SamSerialPort.Write(temp_str & Chr(13))
+            frmSam.SamSerialPort.Write(temp_str & vbCr)
 
             timer100ms = 50 'base time is 100ms. 50=5secs
 

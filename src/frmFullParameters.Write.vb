@@ -147,16 +147,16 @@ Partial Public Class frmFullParameters
 
 
         If RadioButtonCOM.Checked = True Or RadioButtonCSD.Checked = True Then
-            frmSam.SamSerialPort.Write(atstr & Chr(13) & Chr(10))
+            frmSam.SamSerialPort.Write(atstr & vbCrLf)
 
             timer100ms = 50
             UARTInbuff = ""
             gotreply = False
             Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                 Application.DoEvents()
-                If InStr(UARTInbuff, Chr(10)) Then
-                    instring = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                    UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+                If InStr(UARTInbuff, vbLf) Then
+                    instring = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                    UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
                     If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
                         gotreply = True
                     End If
@@ -184,7 +184,7 @@ Partial Public Class frmFullParameters
             End If
 
 
-            Dim arrTxbytes() As Byte = System.Text.Encoding.ASCII.GetBytes(atstr & Chr(13) & Chr(10))
+            Dim arrTxbytes() As Byte = System.Text.Encoding.ASCII.GetBytes(atstr & vbCrLf)
             RemoteUDPEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort)
             If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, RemoteUDPEndPoint, AddressOf UDPStreamReceiver, Nothing)
             UDPSocket.SendTo(arrTxbytes, 0, arrTxbytes.Length, SocketFlags.None, RemoteUDPEndPoint)
@@ -193,9 +193,9 @@ Partial Public Class frmFullParameters
             gotreply = False
             Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                 Application.DoEvents()
-                If InStr(PSDInbuff, Chr(10)) Then
-                    instring = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
-                    PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
+                If InStr(PSDInbuff, vbLf) Then
+                    instring = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                    PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                     If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
                         gotreply = True
                     End If
@@ -206,16 +206,16 @@ Partial Public Class frmFullParameters
         End If
         If RadioButtonTCP.Checked = True Then
             If TCPClientSocket.Connected = True Then
-                Dim arrTxbytes() As Byte = System.Text.Encoding.ASCII.GetBytes(atstr & Chr(13) & Chr(10))
+                Dim arrTxbytes() As Byte = System.Text.Encoding.ASCII.GetBytes(atstr & vbCrLf)
                 TCPClientSocket.Send(arrTxbytes, 0, arrTxbytes.Length, SocketFlags.None)
                 timer100ms = 100
                 PSDInbuff = ""
                 gotreply = False
                 Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                     Application.DoEvents()
-                    If InStr(PSDInbuff, Chr(10)) Then
-                        instring = Mid(PSDInbuff, 1, InStr(PSDInbuff, Chr(10)))
-                        PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, Chr(10)) + 1)
+                    If InStr(PSDInbuff, vbLf) Then
+                        instring = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                        PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
                         If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
                             gotreply = True
                         End If
@@ -254,7 +254,7 @@ Partial Public Class frmFullParameters
                 Exit Sub
             End If
 
-            frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & Chr(13) & Chr(10))
+            frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbCrLf)
 
             delay1(1) 'wait sms
 
@@ -265,9 +265,9 @@ Partial Public Class frmFullParameters
                 gotreply = False
                 Do Until gotreply = True Or timer100ms = 0 Or cancelform = True
                     Application.DoEvents()
-                    If InStr(UARTInbuff, Chr(10)) Then
-                        instring = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                        UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+                    If InStr(UARTInbuff, vbLf) Then
+                        instring = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                        UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
                         If StrComp(Mid(instring, 1, 28), "Saved parameters to flash...", vbTextCompare) = 0 Then
                             gotreply = True
                         End If

@@ -74,15 +74,12 @@ Partial Public Class frmFullParameters
     ''' empty, but calling .Length or another member on it throws.
     ''' </summary>
     Dim PSDInbuff, PSDClonebuff As String
-    ''' <summary>
-    ''' The constant does not size readBuffer, so changing one does not change the other.
-    ''' </summary>
     Private Const READ_BUFFER_SIZE As Integer = 2000
     ''' <summary>
-    ''' In VB the 2000 is the upper bound, not the count, so this array holds 2001 bytes with
+    ''' In VB the size is the upper bound, not the count, so this array holds 2001 bytes with
     ''' indexes 0 to 2000.
     ''' </summary>
-    Dim readBuffer(2000) As Byte
+    Dim readBuffer(READ_BUFFER_SIZE) As Byte
     ''' <summary>
     ''' The sockets stay Nothing until created, so any send, receive or close must check for Nothing
     ''' first.

@@ -50,7 +50,7 @@ Public Class frmRemoteAT
 
         If RadioButtonCSD.Checked Then
 
-            frmSam.SamSerialPort.Write(txtstring & Chr(13))
+            frmSam.SamSerialPort.Write(txtstring & vbCr)
 
             timer100ms = 50
             UARTInbuff = ""
@@ -82,7 +82,7 @@ Public Class frmRemoteAT
                 CmdSend.Enabled = True
                 Exit Sub
             End If
-            BUFF = System.Text.Encoding.ASCII.GetBytes(txtstring & Chr(13))
+            BUFF = System.Text.Encoding.ASCII.GetBytes(txtstring & vbCr)
             RemoteUDPEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort) ' Port number for SAM client
             If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)
             UDPSocket.SendTo(BUFF, 0, BUFF.Length, SocketFlags.None, RemoteUDPEndPoint)
@@ -109,7 +109,7 @@ Public Class frmRemoteAT
 
             If TCPClientSocket.Connected Then
 
-                BUFF = System.Text.Encoding.ASCII.GetBytes(txtstring & Chr(13) & vbLf)
+                BUFF = System.Text.Encoding.ASCII.GetBytes(txtstring & vbCrLf)
 
                 TCPClientSocket.Send(BUFF, 0, BUFF.Length, SocketFlags.None)
 
@@ -136,7 +136,7 @@ Public Class frmRemoteAT
 
 
         If RadioButtonSMS.Checked Then
-            frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & Chr(13) & vbLf)
+            frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbCrLf)
             delay1(1)
             If send_sms(txtstring, TxtSam_Phoneno.Text) Then
                 timer100ms = 150
@@ -162,7 +162,7 @@ Public Class frmRemoteAT
     Function send_sms(ByVal sms As String, ByVal phoneno As String) As Boolean
         Dim rx_buff As String
         Dim retbuff As Boolean
-        frmSam.SamSerialPort.Write("AT+CMGS=" & phoneno & Chr(13))
+        frmSam.SamSerialPort.Write("AT+CMGS=" & phoneno & vbCr)
         timer100ms = 10
         UARTInbuff = ""
         retbuff = False
@@ -251,7 +251,7 @@ Public Class frmRemoteAT
         CmdHangUp.Visible = True
         StatusStripCSD.Text = " Calling " & TxtSam_Dialno.Text & "... "
 
-        frmSam.SamSerialPort.Write("ATD" & TxtSam_Dialno.Text & Chr(13) & vbLf)
+        frmSam.SamSerialPort.Write("ATD" & TxtSam_Dialno.Text & vbCrLf)
 
         timer100ms = 600
         UARTInbuff = ""
@@ -373,7 +373,7 @@ Public Class frmRemoteAT
         Dim retbuff As Boolean
         CmdHangUp.Enabled = False
 
-        frmSam.SamSerialPort.Write("ATH" & Chr(13))
+        frmSam.SamSerialPort.Write("ATH" & vbCr)
 
         timer100ms = 30
         UARTInbuff = ""
@@ -808,7 +808,7 @@ DISCONNECTERR:
         End If
 
         If RadioButtonSMS.Checked Then
-            frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & Chr(13) & vbLf)
+            frmSam.SamSerialPort.Write("AT+CMGF=1;+CNMI=2,2" & vbCrLf)
             delay1(1)
             If send_sms(ATCommand, TxtSam_Phoneno.Text) Then
                 timer100ms = 150
@@ -861,7 +861,7 @@ DISCONNECTERR:
     Function asktcp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim BUFF() As Byte
 
-        BUFF = System.Text.Encoding.ASCII.GetBytes(atcommand & Chr(13) & vbLf)
+        BUFF = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCrLf)
 
         ' Cleared before sending: the answer is added on the receive thread and may come at once.
         PSDInbuff = ""
@@ -892,7 +892,7 @@ DISCONNECTERR:
     Function askudp_string1(ByVal atcommand As String, ByVal response As String) As String
         Dim BUFF() As Byte
 
-        BUFF = System.Text.Encoding.ASCII.GetBytes(atcommand & Chr(13) & vbLf)
+        BUFF = System.Text.Encoding.ASCII.GetBytes(atcommand & vbCrLf)
 
         RemoteUDPEndPoint = New IPEndPoint(System.Net.IPAddress.Parse(TxtSam_IP.Text), SamRUDPCmdPort) ' Port number for SAM client
         If UDPReceive Is Nothing Then UDPReceive = UDPSocket.BeginReceiveFrom(readBuffer, 0, READ_BUFFER_SIZE, 0, RemoteUDPEndPoint, New AsyncCallback(AddressOf UDPStreamReceiver), Nothing)

@@ -136,8 +136,8 @@ Friend Class frmmodem
         ' becomes '"Net"' with the quotes kept. With no quote InStr(2, ...) is 0 and the field
         ' stays empty.
         textstr = ask_string1("AT+COPS=3,0;+COPS?", "+COPS: ")
-        If InStr(textstr, Chr(34)) <> 0 Then textstr = Mid(textstr, InStr(textstr, Chr(34)))
-        TxtNetwork.Text = Mid(textstr, 1, InStr(2, textstr, Chr(34)))
+        If InStr(textstr, ControlChars.Quote) <> 0 Then textstr = Mid(textstr, InStr(textstr, ControlChars.Quote))
+        TxtNetwork.Text = Mid(textstr, 1, InStr(2, textstr, ControlChars.Quote))
 
 
         ToolStripStatusLabel2.Text = "Detecting IP addresses..."
@@ -153,9 +153,9 @@ Friend Class frmmodem
 
             System.Windows.Forms.Application.DoEvents()
 
-            If InStr(UARTInbuff, Chr(10)) <> 0 Then
-                textstr = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+            If InStr(UARTInbuff, vbLf) <> 0 Then
+                textstr = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                 If StrComp(Mid(textstr, 1, 5), "$IP: ", CompareMethod.Text) = 0 Then
                     TxtModemIP.Text = Mid(textstr, 6).TrimEnd(vbCr, vbLf)
@@ -221,10 +221,10 @@ step_detect_end:
                 ' never ends.
                 System.Windows.Forms.Application.DoEvents()
 
-                If InStr(UARTInbuff, Chr(10)) <> 0 Then
+                If InStr(UARTInbuff, vbLf) <> 0 Then
 
-                    login_str = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                    UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+                    login_str = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                    UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                     If StrComp(Mid(login_str, 1, 2), "OK", CompareMethod.Text) = 0 Then
                         answered = True
@@ -302,9 +302,9 @@ step_detect_end:
         Do Until (datafound Or timer100ms = 0 Or CancelDetect = True)
 
             System.Windows.Forms.Application.DoEvents()
-            If InStr(UARTInbuff, Chr(10)) <> 0 Then
-                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+            If InStr(UARTInbuff, vbLf) <> 0 Then
+                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                 ' Search for +CSQ:   
                 If StrComp(Mid(text_line, 1, 6), "+CSQ: ", CompareMethod.Text) = 0 Then
@@ -352,9 +352,9 @@ step_detect_end:
         Do Until (datafound Or timer100ms = 0 Or CancelDetect = True)
 
             System.Windows.Forms.Application.DoEvents()
-            If InStr(UARTInbuff, Chr(10)) <> 0 Then
-                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+            If InStr(UARTInbuff, vbLf) <> 0 Then
+                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                 ' Search for the response
                 If StrComp(Mid(text_line, 1, Len(response)), response, CompareMethod.Text) = 0 Then
@@ -392,9 +392,9 @@ step_detect_end:
         Do Until (datafound Or timer100ms = 0 Or CancelDetect = True)
 
             System.Windows.Forms.Application.DoEvents()
-            If InStr(UARTInbuff, Chr(10)) <> 0 Then
-                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+            If InStr(UARTInbuff, vbLf) <> 0 Then
+                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                 ' Search for the response
                 If Len(text_line) >= minimumlen Then
@@ -435,9 +435,9 @@ step_detect_end:
         Do Until (datafound Or timer100ms = 0 Or CancelDetect = True)
 
             System.Windows.Forms.Application.DoEvents()
-            If InStr(UARTInbuff, Chr(10)) <> 0 Then
-                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, Chr(10)))
-                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, Chr(10)) + 1)
+            If InStr(UARTInbuff, vbLf) <> 0 Then
+                text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
                 ' Search for the response1
                 If StrComp(Mid(text_line, 1, Len(response1)), response1, CompareMethod.Text) = 0 Then

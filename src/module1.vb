@@ -111,7 +111,7 @@ Module module1
         For i = 0 To 31
             With g
                 If i > signal Then pLine.Color = Color.Gray
-                .DrawLine(pLine, startX + (i * gap), 580, startX + (i * gap), height - i * gap)
+                .DrawLine(pLine, startX + (i * gap), height, startX + (i * gap), height - i * gap)
             End With
         Next
         pLine.Dispose()
@@ -132,7 +132,7 @@ Module module1
             enpass = password
             lenkey = 16 - lenkey
             For padn = 1 To lenkey
-                enpass = enpass & Chr(0)
+                enpass = enpass & vbNullChar
             Next
         End If
         k0 = Asc(Mid(enpass, 4, 1)) * &H1000000& + Asc(Mid(enpass, 3, 1)) * &H10000& + Asc(Mid(enpass, 2, 1)) * &H100& + Asc(Mid(enpass, 1, 1)) And &HFFFFFFFFL
@@ -163,7 +163,7 @@ Module module1
             enpass = password
             lenkey = 16 - lenkey
             For padn = 1 To lenkey
-                enpass = enpass & Chr(0)
+                enpass = enpass & vbNullChar
             Next
         End If
         k0 = Asc(Mid(enpass, 4, 1)) * &H1000000& + Asc(Mid(enpass, 3, 1)) * &H10000& + Asc(Mid(enpass, 2, 1)) * &H100& + Asc(Mid(enpass, 1, 1)) And &HFFFFFFFFL
@@ -192,7 +192,7 @@ Module module1
             endata = data
             lendata = 16 - lendata
             For padn = 1 To lendata
-                endata = endata & Chr(0)
+                endata = endata & vbNullChar
             Next
         End If
 
