@@ -28,7 +28,7 @@ Public Class frmCSQ
     Dim RemoteUDPEndPoint As IPEndPoint
     Dim LocalUDPEndPoint As IPEndPoint
     Dim RemoteTCPEndPoint As IPEndPoint
-    Dim LocalTCPPEndPoint As IPEndPoint
+    Dim LocalTCPEndPoint As IPEndPoint
 
     Private Sub frmCSQ_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error Resume Next

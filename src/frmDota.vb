@@ -27,7 +27,7 @@ Public Class frmDota
     Private RemoteUDPEndPoint As System.Net.IPEndPoint
     Private LocalUDPEndPoint As System.Net.IPEndPoint
     Public RemoteTCPEndPoint As System.Net.IPEndPoint
-    Private LocalTCPPEndPoint As System.Net.IPEndPoint
+    Private LocalTCPEndPoint As System.Net.IPEndPoint
 
     Private Const ACK As Byte = &H6S
     Private Const NACK As Byte = &H15S

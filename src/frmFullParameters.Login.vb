@@ -3,7 +3,7 @@ Partial Public Class frmFullParameters
 
     Private Sub CmdReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdReset.Click
         On Error Resume Next
-        Dim ansyy As String
+        Dim replyline As String
         Dim sending_str As String
 
         If RadioButtonCOM.Checked = False Then
@@ -74,9 +74,9 @@ Partial Public Class frmFullParameters
         Do Until timer100ms = 0
             Application.DoEvents()
             If InStr(UARTInbuff, vbLf) <> 0 Then
-                ansyy = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                replyline = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
-                If StrComp(Mid(ansyy, 1, 12), "SAM Reset...", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(replyline, 1, 12), "SAM Reset...", CompareMethod.Text) = 0 Then
                     timer100ms = 0
 
                 End If
@@ -84,9 +84,9 @@ Partial Public Class frmFullParameters
 
             If InStr(PSDInbuff, vbLf) <> 0 Then
 
-                ansyy = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
+                replyline = Mid(PSDInbuff, 1, InStr(PSDInbuff, vbLf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, vbLf) + 1)
-                If StrComp(Mid(ansyy, 1, 12), "SAM Reset...", CompareMethod.Text) = 0 Then
+                If StrComp(Mid(replyline, 1, 12), "SAM Reset...", CompareMethod.Text) = 0 Then
                     timer100ms = 0
 
                 End If

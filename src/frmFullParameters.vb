@@ -102,7 +102,7 @@ Partial Public Class frmFullParameters
     ''' RemoteTCPEndPoint is Public and may be read or replaced from outside the form.
     ''' </summary>
     Public RemoteTCPEndPoint As IPEndPoint
-    Dim LocalTCPPEndPoint As IPEndPoint
+    Dim LocalTCPEndPoint As IPEndPoint
 
 
     ''' <summary>

@@ -204,7 +204,7 @@ step_detect_end:
         ' Send AT and listen for OK
         frmSam.SamSerialPort.Write("ATE1" & vbCrLf)
 
-        Dim login_str As String
+        Dim text_line As String
         Dim onecommand As String
         Dim answered As Boolean
         answered = False
@@ -223,17 +223,17 @@ step_detect_end:
 
                 If InStr(UARTInbuff, vbLf) <> 0 Then
 
-                    login_str = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
+                    text_line = Mid(UARTInbuff, 1, InStr(UARTInbuff, vbLf))
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, vbLf) + 1)
 
-                    If StrComp(Mid(login_str, 1, 2), "OK", CompareMethod.Text) = 0 Then
+                    If StrComp(Mid(text_line, 1, 2), "OK", CompareMethod.Text) = 0 Then
                         answered = True
                         check_speed = 1
                         Exit Function
                     End If
 
                     ' Example Required Login Password
-                    If StrComp(Mid(login_str, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
+                    If StrComp(Mid(text_line, 1, 14), "Required Login", CompareMethod.Text) = 0 Then
                         ' Perform the Login
                         onecommand = "AT$LOGIN=2" & "," & TxtLoginUsername.Text & "," & TxtLoginPassword.Text
                         ' Username and password are joined with commas, so a comma in either one

@@ -12,13 +12,13 @@ Module module1
     Public UARTInbuff As String
     Public Function myIP() As System.Net.IPAddress
         Dim IP() As System.Net.IPAddress
-        Dim ipadrr As String
+        Dim ipprefix As String
         Dim i As Integer
         IP = System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName()).AddressList
         myIP = IP(0)
         For i = 0 To IP.GetUpperBound(0)
-            ipadrr = IP(i).ToString.Substring(0, 3)
-            If ipadrr <> "169" And ipadrr <> "127" And ipadrr <> "192" Then
+            ipprefix = IP(i).ToString.Substring(0, 3)
+            If ipprefix <> "169" And ipprefix <> "127" And ipprefix <> "192" Then
                 myIP = IP(i)
             End If
         Next

@@ -80,7 +80,7 @@ Public Class SerialLink
         Loop
     End Sub
 
-    ' The speed the program's port is set to, as the termios speed code.
+    ' Whether the program's port is set to our speed (termios speed code or plain baud).
     Private Function PortSpeedOk() As Boolean
         Dim t(63) As Byte
         If c_tcgetattr(fd, t) <> 0 Then Return False

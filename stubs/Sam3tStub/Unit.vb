@@ -85,7 +85,7 @@ Public Class Session
     Private ReadOnly line As New StringBuilder
     Private challenge As Boolean, seed As UInteger, key As UInteger
     ' Raw-byte input: a command that must take the next n bytes unparsed calls ReadRaw(n, handler);
-    ' the handler gets the bytes and returns the answer. (For the firmware commands, added later.)
+    ' the handler gets the bytes and returns the answer (the firmware blocks, Firmware.vb).
     Private rawLeft As Integer, rawBuf As List(Of Byte), rawDone As Func(Of Byte(), String)
 
     Public Sub New(unit As Unit, serialLine As Boolean)
