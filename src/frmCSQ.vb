@@ -69,7 +69,7 @@ no_username_password:
     Event LineReceived(ByVal Data As String)            '******** define event
     Private Sub get_CSQ_signal()
         Dim s As String
-        Dim i As String
+        Dim rxline As String
         s = "AT+CSQ"
         If RadioButtonCOM.Checked Or RadioButtonCSD.Checked Then
             frmSam.SamSerialPort.Write(s + vbCr)
@@ -84,22 +84,22 @@ no_username_password:
                 If InStr(UARTInbuff, ControlChars.Lf) Then
                     ' The line taken includes its line feed, and only the text after it stays
                     ' buffered. A partial line waits for the next pass.
-                    i = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
+                    rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, ControlChars.Lf) + 1)
-                    If StrComp(Mid(i, 1, 2), "OK", vbTextCompare) = 0 Then
+                    If StrComp(Mid(rxline, 1, 2), "OK", vbTextCompare) = 0 Then
                         ok = True
                     End If
-                    If StrComp(Mid(i, 1, 6), "+CSQ: ", vbTextCompare) = 0 Then
+                    If StrComp(Mid(rxline, 1, 6), "+CSQ: ", vbTextCompare) = 0 Then
                         ' "+CSQ: " is six characters, so the value starts at character 7. A comma
                         ' at 8 means a single digit: "+CSQ: 9,99" gives signal 9 and BER 99, while
                         ' "+CSQ: 23,99" gives signal 23 and BER 99 taken from characters 10 and
                         ' 11.
-                        If Mid(i, 8, 1) = "," Then
-                            signal = Val(Mid(i, 7, 1))
-                            BER = Val(Mid(i, 9, 2))
+                        If Mid(rxline, 8, 1) = "," Then
+                            signal = Val(Mid(rxline, 7, 1))
+                            BER = Val(Mid(rxline, 9, 2))
                         Else
-                            signal = Val(Mid(i, 7, 2))
-                            BER = Val(Mid(i, 10, 2))
+                            signal = Val(Mid(rxline, 7, 2))
+                            BER = Val(Mid(rxline, 10, 2))
                         End If
                         DrawLine(Me, signal)
                         CSQLabel.Text = "CSQ Signal = " + signal.ToString
@@ -120,18 +120,18 @@ no_username_password:
             While Not (ok Or timer100ms = 0)
                 Application.DoEvents()
                 If InStr(PSDInbuff, ControlChars.Lf) Then
-                    i = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
+                    rxline = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
                     PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, ControlChars.Lf) + 1)
-                    If StrComp(Mid(i, 1, 2), "OK", vbTextCompare) = 0 Then
+                    If StrComp(Mid(rxline, 1, 2), "OK", vbTextCompare) = 0 Then
                         ok = True
                     End If
-                    If StrComp(Mid(i, 1, 6), "+CSQ: ", vbTextCompare) = 0 Then
-                        If Mid(i, 8, 1) = "," Then
-                            signal = Val(Mid(i, 7, 1))
-                            BER = Val(Mid(i, 9, 2))
+                    If StrComp(Mid(rxline, 1, 6), "+CSQ: ", vbTextCompare) = 0 Then
+                        If Mid(rxline, 8, 1) = "," Then
+                            signal = Val(Mid(rxline, 7, 1))
+                            BER = Val(Mid(rxline, 9, 2))
                         Else
-                            signal = Val(Mid(i, 7, 2))
-                            BER = Val(Mid(i, 10, 2))
+                            signal = Val(Mid(rxline, 7, 2))
+                            BER = Val(Mid(rxline, 10, 2))
                         End If
                         DrawLine(Me, signal)
                         CSQLabel.Text = "CSQ Signal = " + signal.ToString
@@ -152,18 +152,18 @@ no_username_password:
                 While Not (ok Or timer100ms = 0)
                     Application.DoEvents()
                     If InStr(PSDInbuff, ControlChars.Lf) Then
-                        i = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
+                        rxline = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
                         PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, ControlChars.Lf) + 1)
-                        If StrComp(Mid(i, 1, 2), "OK", vbTextCompare) = 0 Then
+                        If StrComp(Mid(rxline, 1, 2), "OK", vbTextCompare) = 0 Then
                             ok = True
                         End If
-                        If StrComp(Mid(i, 1, 6), "+CSQ: ", vbTextCompare) = 0 Then
-                            If Mid(i, 8, 1) = "," Then
-                                signal = Val(Mid(i, 7, 1))
-                                BER = Val(Mid(i, 9, 2))
+                        If StrComp(Mid(rxline, 1, 6), "+CSQ: ", vbTextCompare) = 0 Then
+                            If Mid(rxline, 8, 1) = "," Then
+                                signal = Val(Mid(rxline, 7, 1))
+                                BER = Val(Mid(rxline, 9, 2))
                             Else
-                                signal = Val(Mid(i, 7, 2))
-                                BER = Val(Mid(i, 10, 2))
+                                signal = Val(Mid(rxline, 7, 2))
+                                BER = Val(Mid(rxline, 10, 2))
                             End If
                             DrawLine(Me, signal)
                             CSQLabel.Text = "CSQ Signal = " + signal.ToString
@@ -177,7 +177,7 @@ no_username_password:
     End Sub
 
     Function send_sms(ByVal sms As String, ByVal phoneno As String) As Boolean
-        Dim i As String
+        Dim rxline As String
         '*************************    wake up on first call to frmSam
         frmSam.SamSerialPort.Write("AT+CMGS=" + phoneno + vbCr)
         ' Waits up to 1 s for the ">" prompt. The text is sent even if the prompt never came.
@@ -199,9 +199,9 @@ no_username_password:
         While Not (ok Or timer100ms = 0)
             Application.DoEvents()
             If InStr(UARTInbuff, ControlChars.Lf) Then
-                i = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
+                rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, ControlChars.Lf) + 1)
-                If StrComp(Mid(i, 1, 6), "+CMGS:", vbTextCompare) = 0 Then
+                If StrComp(Mid(rxline, 1, 6), "+CMGS:", vbTextCompare) = 0 Then
                     Return True
                 End If
             End If
@@ -260,16 +260,16 @@ no_username_password:
         frmSam.SamSerialPort.Write("ATD" + TxtSam_Dialno.Text + vbCrLf)
         timer100ms = 600
         UARTInbuff = ""
-        Dim i As String
+        Dim rxline As String
         Dim ok As Boolean = False
         While Not (ok Or timer100ms = 0)
             Application.DoEvents()
             If InStr(UARTInbuff, ControlChars.Lf) Then
-                i = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
+                rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, ControlChars.Lf) + 1)
 
                 '********************* if connected *************************
-                If InStr(i, "CONNECT") Then
+                If InStr(rxline, "CONNECT") Then
                     ok = True
                     CmdDialNo.Visible = False
                     CmdDisconnect.Enabled = True
@@ -300,13 +300,13 @@ no_username_password:
                     ' and CmdDisconnect is the way to end it.
                     Exit Sub
                 End If
-                If InStr(i, "BUSY") Then
+                If InStr(rxline, "BUSY") Then
                     ok = True
                 End If
-                If InStr(i, "NO CARRIER") Then
+                If InStr(rxline, "NO CARRIER") Then
                     ok = True
                 End If
-                If InStr(i, "NO DIALTONE") Then
+                If InStr(rxline, "NO DIALTONE") Then
                     ok = True
                 End If
             End If
@@ -326,7 +326,7 @@ no_username_password:
         Dim toggle_count As Integer = 0
 
         UARTInbuff = ""
-        Dim i As String
+        Dim rxline As String
         Dim ok As Boolean = False
         ' Up to four escape attempts, each waiting 3 s for OK or NO CARRIER. ATH is sent
         ' afterwards in every case.
@@ -349,9 +349,9 @@ no_username_password:
             While Not (ok Or timer100ms = 0)
                 Application.DoEvents()
                 If InStr(UARTInbuff, ControlChars.Lf) Then
-                    i = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
+                    rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, ControlChars.Lf) + 1)
-                    If StrComp(Mid(i, 1, 2), "OK", vbTextCompare) = 0 Or StrComp(Mid(i, 1, 10), "NO CARRIER", vbTextCompare) = 0 Then
+                    If StrComp(Mid(rxline, 1, 2), "OK", vbTextCompare) = 0 Or StrComp(Mid(rxline, 1, 10), "NO CARRIER", vbTextCompare) = 0 Then
                         ok = True
                     End If
                 End If
@@ -371,14 +371,14 @@ no_username_password:
 
             timer100ms = 30
             UARTInbuff = ""
-            Dim i As String
+            Dim rxline As String
             Dim ok As Boolean = False
             While Not (ok Or timer100ms = 0)
                 Application.DoEvents()
                 If InStr(UARTInbuff, ControlChars.Lf) Then
-                    i = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
+                    rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
                     UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, ControlChars.Lf) + 1)
-                    If StrComp(Mid(i, 1, Len(response)), response, vbTextCompare) = 0 Then
+                    If StrComp(Mid(rxline, 1, Len(response)), response, vbTextCompare) = 0 Then
                         ok = True
                     End If
                 End If
@@ -396,16 +396,16 @@ no_username_password:
         frmSam.SamSerialPort.Write("ATH" + vbCr)
         timer100ms = 30
         UARTInbuff = ""
-        Dim i As String
+        Dim rxline As String
         Dim ok As Boolean = False
         While Not (ok Or timer100ms = 0)
             Application.DoEvents()
             If InStr(UARTInbuff, ControlChars.Lf) Then
-                i = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
+                rxline = Mid(UARTInbuff, 1, InStr(UARTInbuff, ControlChars.Lf))
                 UARTInbuff = Mid(UARTInbuff, InStr(UARTInbuff, ControlChars.Lf) + 1)
                 ' The controls are reset only when the modem confirms. On a 3 s timeout only
                 ' CmdHangUp is disabled.
-                If StrComp(Mid(i, 1, 2), "OK", vbTextCompare) = 0 Or StrComp(Mid(i, 1, 10), "NO CARRIER", vbTextCompare) = 0 Then
+                If StrComp(Mid(rxline, 1, 2), "OK", vbTextCompare) = 0 Or StrComp(Mid(rxline, 1, 10), "NO CARRIER", vbTextCompare) = 0 Then
                     ok = True
                     CmdDialNo.Enabled = True
                     CmdDialNo.Visible = True
@@ -819,7 +819,7 @@ ignore:
         Dim bufferlen As Byte()
         ReDim bufferlen(200)
         Dim smstextlen As Integer
-        Dim i As String
+        Dim rxline As String
         ' With Resume Next a malformed reply does not stop the sequence. Every exit path
         ' re-enables CmdLogIn before leaving.
         On Error Resume Next
@@ -948,21 +948,21 @@ ignore:
         TCPClientSocket.Send(writebuff, 0, writebuff.Length, SocketFlags.None)
         timer100ms = 100
         asktcp_string1 = ""
-        Dim i As String
+        Dim rxline As String
         Dim ok As Boolean = False
         While Not (ok Or timer100ms = 0 Or CancelSend)
             Application.DoEvents()
             If InStr(PSDInbuff, ControlChars.Lf) Then
-                i = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
+                rxline = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, ControlChars.Lf) + 1)
-                If StrComp(Mid(i, 1, Len(response)), response, vbTextCompare) = 0 Then
-                    i = Mid(i, Len(response) + 1)
-                    asktcp_string1 = Mid(i, 1, InStr(i, ControlChars.Cr) - 1)
+                If StrComp(Mid(rxline, 1, Len(response)), response, vbTextCompare) = 0 Then
+                    rxline = Mid(rxline, Len(response) + 1)
+                    asktcp_string1 = Mid(rxline, 1, InStr(rxline, ControlChars.Cr) - 1)
                     ok = True
                 End If
                 ' OK also ends the wait, so a command that answers with no matching line returns
                 ' the empty string.
-                If StrComp(Mid(i, 1, 2), "OK", vbTextCompare) = 0 Then
+                If StrComp(Mid(rxline, 1, 2), "OK", vbTextCompare) = 0 Then
                     ok = True
                 End If
             End If
@@ -981,19 +981,19 @@ ignore:
         UDPSocket.SendTo(writebuff, 0, writebuff.Length, SocketFlags.None, RemoteUDPEndPoint)
         timer100ms = 100
         askudp_string1 = ""
-        Dim i As String
+        Dim rxline As String
         Dim ok As Boolean = False
         While Not (ok Or timer100ms = 0 Or CancelSend)
             Application.DoEvents()
             If InStr(PSDInbuff, ControlChars.Lf) Then
-                i = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
+                rxline = Mid(PSDInbuff, 1, InStr(PSDInbuff, ControlChars.Lf))
                 PSDInbuff = Mid(PSDInbuff, InStr(PSDInbuff, ControlChars.Lf) + 1)
-                If StrComp(Mid(i, 1, Len(response)), response, vbTextCompare) = 0 Then
-                    i = Mid(i, Len(response) + 1)
-                    askudp_string1 = Mid(i, 1, InStr(i, ControlChars.Cr) - 1)
+                If StrComp(Mid(rxline, 1, Len(response)), response, vbTextCompare) = 0 Then
+                    rxline = Mid(rxline, Len(response) + 1)
+                    askudp_string1 = Mid(rxline, 1, InStr(rxline, ControlChars.Cr) - 1)
                     ok = True
                 End If
-                If StrComp(Mid(i, 1, 2), "OK", vbTextCompare) = 0 Then
+                If StrComp(Mid(rxline, 1, 2), "OK", vbTextCompare) = 0 Then
                     ok = True
                 End If
             End If
