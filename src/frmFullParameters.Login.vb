@@ -304,7 +304,7 @@ Partial Public Class frmFullParameters
 
     Private Sub UpdateLogin()
         Dim ON_line(200) As Byte
-        Dim sending_str, intext, hexpart, enciphst As String
+        Dim sending_str, intext, hexpart As String
         Dim crc16res As Integer
 
         Dim hcmsb, ecval As Byte
@@ -415,7 +415,6 @@ Partial Public Class frmFullParameters
 
         intext = ""
         hexpart = ""
-        enciphst = ""
 
         If RadioButtonTCP.Checked = True Then
             If TCPClientSocket.Connected = True Then

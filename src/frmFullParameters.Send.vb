@@ -36,7 +36,7 @@ Partial Public Class frmFullParameters
             If (lonibble >= 65 And lonibble <= 70) Then lonibble = lonibble - 55
             If (hinibble >= 48 And hinibble <= 57) Then hinibble = hinibble - 48
             If (hinibble >= 65 And hinibble <= 70) Then hinibble = hinibble - 55 '55=65-10
-            ' For example, "3F" gives v=3 and dump=15, so the byte is 3*16+15 = 63.
+            ' For example, "3F" gives hinibble=3 and lonibble=15, so the byte is 3*16+15 = 63.
             tempencstring(n) = hinibble * 16 + lonibble
             n += 1
         Loop While n <= 15
